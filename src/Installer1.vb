@@ -1,0 +1,129 @@
+Imports System.ComponentModel
+Imports System.Configuration.Install
+Imports System.Xml
+<System.ComponentModel.RunInstaller(True)> Public Class Installer1
+    Inherits System.Configuration.Install.Installer
+
+    'Required by the Component Designer
+    Private components As System.ComponentModel.IContainer
+
+    'Installer overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        components = New ComponentModel.Container()
+    End Sub
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Component Designer.
+        InitializeComponent()
+
+    End Sub
+    ''' <summary>
+    ''' Adds a Boomerang button to the terminal toolbar file. A missing or malformed file throws
+    ''' here and fails the install.
+    ''' </summary>
+    Public Overrides Sub Install(ByVal stateSaver As System.Collections.IDictionary)
+        MyBase.Install(stateSaver)
+        Dim blnFound As Boolean
+        'Now check if already entry has been updated in ViewpoitnToolbar Builder
+
+        Dim oXmlTr As New System.Xml.XmlTextReader("C:\fp\swdir\vptoolbar.XML")
+        oXmlTr.WhitespaceHandling = System.Xml.WhitespaceHandling.None
+
+        oXmlTr.Read()
+        Dim sAction As String = oXmlTr.Read()
+
+        ' Walks the Button elements; each must begin with Picture then ToolTip, or
+        ' ReadElementString throws.
+        While Not oXmlTr.EOF
+            oXmlTr.Read()
+            If Not oXmlTr.IsStartElement Then
+                Exit While
+            End If
+            oXmlTr.Read()
+            Dim sPicture = oXmlTr.ReadElementString("Picture")
+            Dim sToolTip = oXmlTr.ReadElementString("ToolTip")
+            sAction = " Picture: " & sPicture & " ToolTip: " & sToolTip
+            If sToolTip = "<![CDATA[Boomerang]]>" Then
+                blnFound = True
+            Else
+                blnFound = False
+            End If
+        End While
+
+        ' Closed before the same file is loaded and overwritten below.
+        oXmlTr.Close()
+
+        If sAction <> "" Then
+            Dim oXD As XmlDocument = New XmlDocument()
+            oXD.Load("C:\fp\swdir\vptoolbar.XML")
+            Dim head As XmlNode
+            Dim root, root_Picture, root_transparent, root_actiontype, root_Action, root_Argument, root_tooltip As XmlNode
+
+            head = oXD.SelectSingleNode("Buttons")
+
+            root = oXD.CreateElement("Button")
+            root_Picture = oXD.CreateElement("Picture")
+            root_transparent = oXD.CreateElement("Transparent")
+            root_transparent.InnerText = "Y"
+            root_actiontype = oXD.CreateElement("ActionType")
+            root_actiontype.InnerText = "E"
+            root_Action = oXD.CreateElement("Action")
+            root_Argument = oXD.CreateElement("Argument")
+            root_tooltip = oXD.CreateElement("ToolTip")
+
+            root_Picture.AppendChild(oXD.CreateCDataSection("C:\fp\swdir\Boomerang\images\Boomerang.bmp"))
+
+            root.AppendChild(root_Picture)
+            root.AppendChild(root_transparent)
+            root.AppendChild(root_actiontype)
+            ' Uninstall finds this button by this exact text with a case-sensitive match, so both
+            ' literals must stay identical.
+            root_Action.AppendChild(oXD.CreateCDataSection("c:\fp\swdir\Boomerang\boomerang.exe"))
+            root.AppendChild(root_Action)
+            root_Argument.AppendChild(oXD.CreateCDataSection(""))
+            root.AppendChild(root_Argument)
+            root_tooltip.AppendChild(oXD.CreateCDataSection("Boomerang"))
+            root.AppendChild(root_tooltip)
+
+            ' The button goes under the root's last child, so Buttons must be the last element of
+            ' the root.
+            oXD.DocumentElement.LastChild.AppendChild(root)
+            oXD.ToString()
+            oXD.Save("C:\fp\swdir\vptoolbar.XML")
+
+        End If
+    End Sub
+    ''' <summary>
+    ''' Removes toolbar buttons whose Action equals the path Install writes. Every Button needs an
+    ''' Action child, or reading InnerText on Nothing throws.
+    ''' </summary>
+    Public Overrides Sub Uninstall(ByVal stateSaver As System.Collections.IDictionary)
+        MyBase.Uninstall(stateSaver)
+        Dim strACT As String
+
+        Dim domPNR As XmlDocument = New XmlDocument
+        domPNR.Load("C:\fp\swdir\vptoolbar.XML")
+        Dim x As XmlNodeList = domPNR.SelectNodes("/ViewpointToolbar/Buttons/Button")
+
+        For Each itemNode As XmlNode In x
+            strACT = itemNode.SelectSingleNode("Action").InnerText
+            If strACT = "c:\fp\swdir\Boomerang\boomerang.exe" Then
+                itemNode.ParentNode.RemoveChild(itemNode)
+                ' The file is saved after each removal.
+                domPNR.Save("C:\fp\swdir\vptoolbar.XML")
+            End If
+        Next itemNode
+
+    End Sub
+End Class

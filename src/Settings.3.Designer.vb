@@ -1,0 +1,57 @@
+Partial Class Settings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtEmailFrom As System.Windows.Forms.TextBox
+    Friend WithEvents txtEmail As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents chkEmailPassword As System.Windows.Forms.CheckBox
+    Friend WithEvents tpLotusNotes As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents txtConfLotusPassword As System.Windows.Forms.TextBox
+    Friend WithEvents txtLotusPassword As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txtLotusDatabase As System.Windows.Forms.TextBox
+    Friend WithEvents txtLotusServer As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents chkLotusSavePassword As System.Windows.Forms.CheckBox
+    Friend WithEvents rbLotusNotes As System.Windows.Forms.RadioButton
+    Friend WithEvents rbOutlook As System.Windows.Forms.RadioButton
+    Friend WithEvents rbSMTP As System.Windows.Forms.RadioButton
+    Friend WithEvents grpSMS As System.Windows.Forms.GroupBox
+    Friend WithEvents txtConfSMSPwd As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtPersonalMsg As System.Windows.Forms.TextBox
+    Friend WithEvents chkSMSPassword As System.Windows.Forms.CheckBox
+    Friend WithEvents txtSMSPwd As System.Windows.Forms.TextBox
+    Friend WithEvents txtSMSID As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents C1DockingTabPage5 As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents ddlClassName As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlClassCode As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlAirlineInfo As System.Windows.Forms.ComboBox
+    Friend WithEvents btnAddAirData As System.Windows.Forms.Button
+    Friend WithEvents btnSaveAirData As System.Windows.Forms.Button
+    Friend WithEvents btnCancelAirData As System.Windows.Forms.Button
+    Friend WithEvents txtClassCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtClassName As System.Windows.Forms.TextBox
+    Friend WithEvents txtAirlineInfo As System.Windows.Forms.TextBox
+    Friend WithEvents btnDeleteAirData As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmbLanguage As System.Windows.Forms.ComboBox
+    Friend WithEvents rblPSF_AfterTax As System.Windows.Forms.RadioButton
+    Friend WithEvents rblPSF_BeforeTax As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents rbKgs As System.Windows.Forms.RadioButton
+    Friend WithEvents rbPcs As System.Windows.Forms.RadioButton
+    Friend WithEvents txtKg As C1.Win.C1Input.C1NumericEdit
+End Class

@@ -1,0 +1,35 @@
+Public Class TermsAndConditions
+
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        Dim strTerms As String
+        ' Empty text saves nothing and keeps the dialog open.
+        If txtTermsAndConditions.Text <> "" Then
+            Form1.Terms_Of_Service = ""
+            ' Only the piece after the last "!" is kept, so the saved text is whatever follows the
+            ' final font marker.
+            Dim s() As String = txtTermsAndConditions.Rtf.Replace("\f0\fs17", "!!!").Replace("\par", "<br />").Split("!"c)
+            ' Drops the first character and the last three; a remainder shorter than three
+            ' characters throws.
+            strTerms = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 4)
+            If strTerms.Contains(">d\fs17") Then
+                strTerms = strTerms.Replace("d\fs17", "")
+            End If
+            If strTerms.Contains("\fs17") Then
+                strTerms = strTerms.Replace("\fs17", "")
+            End If
+            Form1.Terms_Of_Service = strTerms
+            Close()
+        End If
+    End Sub
+
+    Private Sub btnReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReset.Click
+        txtTermsAndConditions.Text = ""
+        Form1.Terms_Of_Service = ""
+    End Sub
+
+    Private Sub TermsAndConditions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        If Form1.Terms_Of_Service <> "" Then
+            txtTermsAndConditions.Text = Form1.Terms_Of_Service.Replace("<br />", "")
+        End If
+    End Sub
+End Class
