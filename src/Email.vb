@@ -260,7 +260,7 @@ Public Class Email
 
             ' This is reached only if every row went through. An exception stops the remaining
             ' rows.
-            MessageBox.Show(String.Format("{0} emails successfully sent to {1}", emailcount, txtTo.Text.Trim), ApplicationID, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(String.Format("{0} emails successfully sent to {1}", emailcount, txtTo.Text.Trim), Common.ApplicationID, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch xmlexp As Xml.XmlException
             MessageBox.Show(xmlexp.Message, ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)

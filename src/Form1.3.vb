@@ -115,7 +115,7 @@ Partial Public Class Form1
         sHTML = sHTML & "<tr><td colspan='4'><br></td></tr>"
         sHTML = sHTML & "</table><div id='printAd'>"
 
-        ds = Get_Ad_for_Tkt_Print(ApplicationID, Date.Now.ToShortDateString, getUserPCC())
+        ds = Get_Ad_for_Tkt_Print(Common.ApplicationID, Date.Now.ToShortDateString, getUserPCC())
         If ds Is Nothing = False Then
             sHTML = sHTML & "<hr><br>"
         End If

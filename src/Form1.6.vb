@@ -11,10 +11,6 @@ Imports System.ComponentModel
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Property Basic_Fare As Double
-    Private Property Total_Fare As Double
-    Private Property Total_Taxes As String
-
     Private Sub ddlPsgrName_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ddlPsgrName.SelectedIndexChanged
         Refresh_Fields(True)
         ddlTicketNo.Items.Clear()
@@ -432,7 +428,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Call_Check_AppVer()
-        Check_AppVer(ApplicationID, Curr_Ver)
+        Check_AppVer(Common.ApplicationID, Curr_Ver)
     End Sub
 
     Private Sub Get_App_Ad()
@@ -440,7 +436,7 @@ Partial Public Class Form1
         City_Code = Business_Layer.City_Code
 
         ' The date is cut to today's date with no time part.
-        Get_Ad_for_Application(ApplicationID, CDate(Date.Now.ToShortDateString), City_Code, Country_Code)
+        Get_Ad_for_Application(Common.ApplicationID, CDate(Date.Now.ToShortDateString), City_Code, Country_Code)
         display_ad_for_application()
     End Sub
 

@@ -377,7 +377,7 @@ Partial Public Class Form1
             SMS.Arrival = objXmlPNR.GetElementsByTagName("AirSeg").Item(0)("EndAirp").InnerText
         End If
         SMS.FlightClass = AirClass_SMS
-        SMS.GTID = GTID
+        SMS.GTID = Business_Layer.GTID
         If Not (SegmentStatus Is Nothing) Then
             SMS.SegStatus = SegmentStatus.ToString.Substring(4).Trim
         Else

@@ -1,0 +1,43 @@
+Imports NUnit.Framework.Api
+Imports NUnit.Framework.Interfaces
+
+' Runs the tests of this assembly in this process, so that Application.StartupPath is the
+' folder that holds Boomerang.exe and the files it reads, and ends with "N passed, N failed".
+Module Program
+
+    Private Class Listener
+        Implements ITestListener
+
+        Public Sub TestStarted(ByVal test As ITest) Implements ITestListener.TestStarted
+        End Sub
+
+        Public Sub TestFinished(ByVal result As ITestResult) Implements ITestListener.TestFinished
+            If Not result.HasChildren Then
+                Console.WriteLine(result.ResultState.Status.ToString() & ": " & result.FullName & If(String.IsNullOrEmpty(result.Message), "", " - " & result.Message))
+            ElseIf result.FailCount > 0 AndAlso Not String.IsNullOrEmpty(result.Message) Then
+                Console.WriteLine(result.FullName & ": " & result.Message)
+            End If
+        End Sub
+
+        Public Sub TestOutput(ByVal output As TestOutput) Implements ITestListener.TestOutput
+            Console.Write(output.Text)
+        End Sub
+
+        Public Sub SendMessage(ByVal message As TestMessage) Implements ITestListener.SendMessage
+        End Sub
+    End Class
+
+    <STAThread()> _
+    Function Main(ByVal args As String()) As Integer
+        Dim runner As New NUnitTestAssemblyRunner(New DefaultTestAssemblyBuilder())
+        Dim settings As New Dictionary(Of String, Object)
+        settings("NumberOfTestWorkers") = 0
+        runner.Load(GetType(Program).Assembly, settings)
+        Dim filter As ITestFilter = NUnit.Framework.Internal.TestFilter.Empty
+        If args.Length > 0 Then filter = New NUnit.Framework.Internal.Filters.FullNameFilter(args(0)) With {.IsRegex = True}
+        Dim result As ITestResult = runner.Run(New Listener(), filter)
+        Console.WriteLine(result.PassCount & " passed, " & result.FailCount & " failed")
+        Return If(result.FailCount = 0, 0, 1)
+    End Function
+
+End Module
