@@ -171,8 +171,8 @@ Public Class Common
         End Try
     End Function
     Public Shared Sub set_Properties()
-        ' Requires loadUserSettings to have succeeded. Throws if the document has no CurCode
-        ' element.
+        ' Throws if the user settings do not load or have no CurCode element.
+        loadUserSettings()
         CurrencyCode = oXmlUserSettings.GetElementsByTagName("CurCode").Item(0).InnerText
     End Sub
 

@@ -389,7 +389,7 @@ Partial Public Class Form1
                                 Locn = IIf(CDbl(Locn.Substring(0, 1)) = 0, Locn.Substring(1), Locn)
                                 Seat = "<td>Seat No:</td><td>" + Locn + "</td>"
                                 retVal = Seat
-                                Exit Function
+                                Return retVal
                             End If
                         Next
                     End If

@@ -106,8 +106,8 @@ Partial Public Class Form1
         For i As Integer = 0 To ArrFilePaths.Length - 1
 
             pcbAd_Banner.Tag = ""
-            Dim Subitems() As String = ArrFilePaths(i).Split("\")
-            pcbAd_Banner.Image = Image.FromFile(Application.StartupPath & "\Ads\" & Subitems(Subitems.Length - 1))
+            Dim Subitems() As String = ArrFilePaths(i).Split("\"c, "/"c)
+            pcbAd_Banner.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(Application.StartupPath & "\Ads\" & Subitems(Subitems.Length - 1))))
             Try
                 pcbAd_Banner.Tag = Get_Ads_Url_Duration(Subitems(Subitems.Length - 1)).Split("#")(0)
                 Duration = Convert.ToInt32(Get_Ads_Url_Duration(Subitems(Subitems.Length - 1)).Split("#")(1))

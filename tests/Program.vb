@@ -14,9 +14,10 @@ Module Program
         Public Sub TestFinished(ByVal result As ITestResult) Implements ITestListener.TestFinished
             If Not result.HasChildren Then
                 Console.WriteLine(result.ResultState.Status.ToString() & ": " & result.FullName & If(String.IsNullOrEmpty(result.Message), "", " - " & result.Message))
-            ElseIf result.FailCount > 0 AndAlso Not String.IsNullOrEmpty(result.Message) Then
+            ElseIf Not String.IsNullOrEmpty(result.Message) Then
                 Console.WriteLine(result.FullName & ": " & result.Message)
             End If
+            If result.ResultState.Status = TestStatus.Failed AndAlso Not String.IsNullOrEmpty(result.StackTrace) Then Console.WriteLine(result.StackTrace)
         End Sub
 
         Public Sub TestOutput(ByVal output As TestOutput) Implements ITestListener.TestOutput
@@ -34,8 +35,9 @@ Module Program
         settings("NumberOfTestWorkers") = 0
         runner.Load(GetType(Program).Assembly, settings)
         Dim filter As ITestFilter = NUnit.Framework.Internal.TestFilter.Empty
-        If args.Length > 0 Then filter = New NUnit.Framework.Internal.Filters.FullNameFilter(args(0)) With {.IsRegex = True}
+        If args.Length > 0 Then filter = NUnit.Framework.Internal.TestFilter.FromXml(TNode.FromXml("<filter><test re='1'>" & args(0) & "</test></filter>"))
         Dim result As ITestResult = runner.Run(New Listener(), filter)
+        If Environment.GetEnvironmentVariable("TEST_XML") IsNot Nothing Then Console.WriteLine(result.ToXml(True).OuterXml)
         Console.WriteLine(result.PassCount & " passed, " & result.FailCount & " failed")
         Return If(result.FailCount = 0, 0, 1)
     End Function

@@ -85,9 +85,45 @@ Namespace Mono.WebKit
                 Throw New NotSupportedException()
             End Get
         End Property
+        ' WinForms reloads the page when the control is disabled or enabled (a modal dialog does both).
         Private ReadOnly Property Navigation As INavigation Implements IWebBrowser.Navigation
             Get
-                Throw New NotSupportedException()
+                Return New History()
+            End Get
+        End Property
+    End Class
+
+    ' The page is set only through DocumentText, so there is no history to walk and a reload keeps it.
+    Friend Class History
+        Implements INavigation
+
+        Public ReadOnly Property CanGoBack As Boolean Implements INavigation.CanGoBack, INavigation.CanGoForward
+            Get
+                Return False
+            End Get
+        End Property
+        Public Function Back() As Boolean Implements INavigation.Back, INavigation.Forward
+            Return False
+        End Function
+        Public Sub Reload() Implements INavigation.Home, INavigation.Reload, INavigation.Stop
+        End Sub
+        Public Sub Reload(ByVal opt As ReloadOption) Implements INavigation.Reload
+        End Sub
+        Public Sub Go(ByVal index As Integer) Implements INavigation.Go
+            Throw New NotSupportedException()
+        End Sub
+        Public Sub Go(ByVal index As Integer, ByVal relative As Boolean) Implements INavigation.Go
+            Throw New NotSupportedException()
+        End Sub
+        Public Sub Go(ByVal url As String) Implements INavigation.Go
+            Throw New NotSupportedException()
+        End Sub
+        Public Sub Go(ByVal url As String, ByVal flags As LoadFlags) Implements INavigation.Go
+            Throw New NotSupportedException()
+        End Sub
+        Public ReadOnly Property HistoryCount As Integer Implements INavigation.HistoryCount
+            Get
+                Return 0
             End Get
         End Property
     End Class

@@ -1,0 +1,17 @@
+Imports NUnit.Framework
+
+<TestFixture()> _
+Public Class StartTests
+
+    <Test()> _
+    Public Sub Start_LicenceCheckRefusesAndClosesForm1()
+        Using d As New Dialogs()
+            Dim f As Form1 = Boomerang.My.MyProject.Forms.Form1
+            f.Show()
+            Dialogs.Pump(3000, Function() f.IsDisposed)
+            Assert.That(d.Messages, Has.Member("Your GTID is not verified or you may need to sign-in again."))
+            Assert.IsTrue(f.IsDisposed)
+        End Using
+    End Sub
+
+End Class
