@@ -9,8 +9,8 @@ mkdir -p "$data"
 wait_port() { for _ in $(seq 1 150); do (exec 3<>/dev/tcp/127.0.0.1/$1) 2>/dev/null && return 0; sleep 0.2; done; echo "port $1 did not open" >&2; return 1; }
 case "${1:-start}" in
 start)
-  dotnet build SoapService/SoapService.vbproj -nologo -v q >/dev/null || exit 1
-  dotnet build TdsServer/TdsServer.vbproj -nologo -v q >/dev/null || exit 1
+  dotnet build SoapService/SoapService.vbproj -nologo -v q -clp:ErrorsOnly >/dev/null || exit 1
+  dotnet build TdsServer/TdsServer.vbproj -nologo -v q -clp:ErrorsOnly >/dev/null || exit 1
   mono SoapService/bin/Debug/net48/SoapService.exe 8081 "$data/soap" >"$data/soap.log" 2>&1 & echo $! >"$data/soap.pid"
   dotnet TdsServer/bin/Debug/net10.0/TdsServer.dll "$data/tds" >"$data/tds.log" 2>&1 & echo $! >"$data/tds.pid"
   python3 -m smtpd -n -c DebuggingServer 127.0.0.1:2525 >"$data/smtp.log" 2>&1 & echo $! >"$data/smtp.pid"

@@ -5,6 +5,9 @@ Imports NUnit.Framework.Interfaces
 ' folder that holds Boomerang.exe and the files it reads, and ends with "N passed, N failed".
 Module Program
 
+    ' NUnit captures Console while a test runs; the report goes to the real standard output.
+    Private ReadOnly Out As IO.TextWriter = Console.Out
+
     Private Class Listener
         Implements ITestListener
 
@@ -13,15 +16,16 @@ Module Program
 
         Public Sub TestFinished(ByVal result As ITestResult) Implements ITestListener.TestFinished
             If Not result.HasChildren Then
-                Console.WriteLine(result.ResultState.Status.ToString() & ": " & result.FullName & If(String.IsNullOrEmpty(result.Message), "", " - " & result.Message))
+                If Not String.IsNullOrEmpty(result.Output) Then Out.Write(result.Output)
+                Out.WriteLine(result.ResultState.Status.ToString() & ": " & result.FullName & If(String.IsNullOrEmpty(result.Message), "", " - " & result.Message))
             ElseIf Not String.IsNullOrEmpty(result.Message) Then
-                Console.WriteLine(result.FullName & ": " & result.Message)
+                Out.WriteLine(result.FullName & ": " & result.Message)
             End If
-            If result.ResultState.Status = TestStatus.Failed AndAlso Not String.IsNullOrEmpty(result.StackTrace) Then Console.WriteLine(result.StackTrace)
+            If result.ResultState.Status = TestStatus.Failed AndAlso Not String.IsNullOrEmpty(result.StackTrace) Then Out.WriteLine(result.StackTrace)
         End Sub
 
         Public Sub TestOutput(ByVal output As TestOutput) Implements ITestListener.TestOutput
-            Console.Write(output.Text)
+            Out.Write(output.Text)
         End Sub
 
         Public Sub SendMessage(ByVal message As TestMessage) Implements ITestListener.SendMessage

@@ -20,8 +20,13 @@ Namespace Mono.WebKit
         ' page is replaced and loads at once; LoadFinished makes WinForms mark the document ready (so
         ' WebBrowser.Document is no longer Nothing) and raise DocumentCompleted.
         Friend Sub Show(html As String)
+            Show(New Page(Me, html))
+        End Sub
+
+        ' A reload shows the same page again.
+        Friend Sub Show(page As Page)
             RaiseEvent LoadStarted(Me, New LoadStartedEventArgs("about:blank", ""))
-            current = New Page(Me, html)
+            current = page
             RaiseEvent LoadCommited(Me, New LoadCommitedEventArgs("about:blank"))
             RaiseEvent LoadFinished(Me, New LoadFinishedEventArgs("about:blank"))
         End Sub
@@ -88,7 +93,7 @@ Namespace Mono.WebKit
         ' WinForms reloads the page when the control is disabled or enabled (a modal dialog does both).
         Private ReadOnly Property Navigation As INavigation Implements IWebBrowser.Navigation
             Get
-                Return New History()
+                Return New History(Me)
             End Get
         End Property
     End Class
@@ -96,6 +101,12 @@ Namespace Mono.WebKit
     ' The page is set only through DocumentText, so there is no history to walk and a reload keeps it.
     Friend Class History
         Implements INavigation
+
+        Private ReadOnly browser As WebBrowser
+
+        Friend Sub New(ByVal browser As WebBrowser)
+            Me.browser = browser
+        End Sub
 
         Public ReadOnly Property CanGoBack As Boolean Implements INavigation.CanGoBack, INavigation.CanGoForward
             Get
@@ -105,9 +116,13 @@ Namespace Mono.WebKit
         Public Function Back() As Boolean Implements INavigation.Back, INavigation.Forward
             Return False
         End Function
-        Public Sub Reload() Implements INavigation.Home, INavigation.Reload, INavigation.Stop
+        Public Sub Home() Implements INavigation.Home, INavigation.Stop
+        End Sub
+        Public Sub Reload() Implements INavigation.Reload
+            browser.Show(CType(browser.Document, Page))
         End Sub
         Public Sub Reload(ByVal opt As ReloadOption) Implements INavigation.Reload
+            Reload()
         End Sub
         Public Sub Go(ByVal index As Integer) Implements INavigation.Go
             Throw New NotSupportedException()
