@@ -506,10 +506,10 @@ Partial Public Class Form1
         'Check Update Button for Flashing utility
 
         If Timer1.Tag = True Then
-            btnUpdate.Image = Image.FromFile(System.AppDomain.CurrentDomain.BaseDirectory & "\" & "Images\NewUpdate-32x32-gray.png")
+            btnUpdate.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(System.AppDomain.CurrentDomain.BaseDirectory & "\" & "Images\NewUpdate-32x32-gray.png")))
             Timer1.Tag = False
         Else
-            btnUpdate.Image = Image.FromFile(System.AppDomain.CurrentDomain.BaseDirectory & "\" & "Images\NewUpdate-32x32.png")
+            btnUpdate.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(System.AppDomain.CurrentDomain.BaseDirectory & "\" & "Images\NewUpdate-32x32.png")))
             Timer1.Tag = True
         End If
 

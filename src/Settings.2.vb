@@ -96,7 +96,7 @@ Partial Public Class Settings
 
         txtAirlineInfo.Focus()
 
-        txtAirlineInfo.AutoCompleteCustomSource.AddRange(Airlines)
+        If Airlines IsNot Nothing Then txtAirlineInfo.AutoCompleteCustomSource.AddRange(Airlines)
     End Sub
 
     Private Sub btnCancelAirData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelAirData.Click

@@ -7,7 +7,7 @@ Public Class TermsAndConditions
             Form1.Terms_Of_Service = ""
             ' Only the piece after the last "!" is kept, so the saved text is whatever follows the
             ' final font marker.
-            Dim s() As String = txtTermsAndConditions.Rtf.Replace("\f0\fs17", "!!!").Replace("\par", "<br />").Split("!"c)
+            Dim s() As String = System.Text.RegularExpressions.Regex.Replace(txtTermsAndConditions.Rtf, "\\f0\\fs\d+", "!!!").Replace("\par", "<br />").Split("!"c)
             ' Drops the first character and the last three; a remainder shorter than three
             ' characters throws.
             strTerms = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 4)

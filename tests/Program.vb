@@ -43,7 +43,9 @@ Module Program
         Dim result As ITestResult = runner.Run(New Listener(), filter)
         If Environment.GetEnvironmentVariable("TEST_XML") IsNot Nothing Then Console.WriteLine(result.ToXml(True).OuterXml)
         Console.WriteLine(result.PassCount & " passed, " & result.FailCount & " failed")
-        Return If(result.FailCount = 0, 0, 1)
+        ' The program's own background threads (ads, versions) would keep the process alive.
+        Environment.Exit(If(result.FailCount = 0, 0, 1))
+        Return 0
     End Function
 
 End Module
