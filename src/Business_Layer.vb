@@ -36,7 +36,7 @@ Public Class Business_Layer
     ''' There is one message per instance. CreateMailItem adds recipients to it, and SendMail
     ''' disposes whatever message it is given, so a sent Email cannot be built again.
     ''' </summary>
-    Dim _email As New System.Net.Mail.MailMessage
+    Dim _email As New System.Net.Mail.MailMessage With {.Body = ""} ' empty as on .NET; Mono starts it as Nothing
     Public Shared GTID, City_Code, Country_Code As String
 
 

@@ -64,7 +64,7 @@ End Class
 ' Form1_Load does after it, with the form's own members and the terminal the program asks.
 Public Module Behind
     Public Function OpenForm1() As Form1
-        Dim f As New Form1()
+        Dim f As Form1 = Boomerang.My.MyProject.Forms.Form1
         RemoveHandler f.Load, AddressOf f.Form1_Load
         f.Show()
         Dim vp As Object = CreateObject("Viewpoint.ViewpointSrv")
