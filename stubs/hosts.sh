@@ -14,7 +14,9 @@ start)
   mono SoapService/bin/Debug/net48/SoapService.exe 8081 "$data/soap" >"$data/soap.log" 2>&1 & echo $! >"$data/soap.pid"
   dotnet TdsServer/bin/Debug/net10.0/TdsServer.dll "$data/tds" >"$data/tds.log" 2>&1 & echo $! >"$data/tds.pid"
   python3 -m smtpd -n -c DebuggingServer 127.0.0.1:2525 >"$data/smtp.log" 2>&1 & echo $! >"$data/smtp.pid"
-  wait_port 8081 && wait_port 14330 && wait_port 2525 ;;
+  wait_port 8081 && wait_port 14330 && wait_port 2525 || exit 1
+  sleep 0.5
+  for p in soap tds smtp; do kill -0 "$(cat "$data/$p.pid")" 2>/dev/null || { echo "$p stand-in did not start (port taken?): $data/$p.log" >&2; exit 1; }; done ;;
 stop)
   for p in soap tds smtp; do [ -f "$data/$p.pid" ] && kill "$(cat "$data/$p.pid")" 2>/dev/null; rm -f "$data/$p.pid"; done ;;
 esac
