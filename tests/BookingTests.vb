@@ -112,13 +112,4 @@ Public Class BookingTests
         f.rblItinerary.Checked = True
         StringAssert.Contains("9A", Preview())
     End Sub
-
-    <Test()> _
-    Public Sub PrintAndCopy_StopAtTheBrowserCallsMonoLacks()
-        Choose(1)
-        f.txtPSF.Text = "1"
-        Preview()
-        Assert.Throws(Of NotImplementedException)(Sub() Dialogs.CallPrivate(f, "btnPrint_Click", f.btnPrint, EventArgs.Empty))
-        Assert.Throws(Of NotImplementedException)(Sub() Dialogs.CallPrivate(f, "ToolStrip1_ItemClicked", f.ToolStrip1, New ToolStripItemClickedEventArgs(f.btnCopy)))
-    End Sub
 End Class

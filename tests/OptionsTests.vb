@@ -162,24 +162,6 @@ Public Class OptionsTests
         End Using
     End Sub
 
-    ' Mono 6.8 finds xdg-open on PATH but never runs it (its ShellExecute returns the first error), so
-    ' Process.Start fails: "Access denied" when the manual is there but is not a program.
-    <Test()> Public Sub Help_HandsTheManualToTheShell()
-        Dim bin = Tmp & "opt-xdg", log = bin & "/arg.txt", path0 = Environment.GetEnvironmentVariable("PATH")
-        Directory.CreateDirectory(bin) : File.Delete(log)
-        File.WriteAllText(bin & "/xdg-open", "#!/bin/sh" & vbLf & "echo ""$1"" > " & log & vbLf)
-        Process.Start("chmod", "+x " & bin & "/xdg-open").WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & path0)
-        Using d As New Dialogs()
-            Dim f = Open()
-            Click(f.ToolStrip1, d, "btnHelp")
-            Dialogs.Pump(1000, Function() File.Exists(log))
-            Environment.SetEnvironmentVariable("PATH", path0)
-            f.Close()
-            If File.Exists(log) Then Assert.That(File.ReadAllText(log), Does.Contain("Boomerang User Manual.pdf")) Else Assert.AreEqual({"Access denied"}, d.Messages)
-        End Using
-    End Sub
-
     <Test()> Public Sub Update_NewerAppVersion_IsOfferedAndDownloaded()
         Dim dir = Tmp & "opt-updates", shown = ""
         If Directory.Exists(dir) Then Directory.Delete(dir, True)

@@ -63,7 +63,7 @@ Public Class SmsTests
 
     <Test()> _
     Public Sub Sms_SendsNowAndByReminder_ReportsListThem_QuotaFalls()
-        Dim before, after, sent, unsent, both, usage As String
+        Dim before, after, sent, unsent, both, usage, text As String
         OnOpen(Of ReminderReport)(Sub(r)
                                      Click(r, "mnuActive_Click") : sent = Texts(r.dgReminderReport, "Message")
                                      Click(r, "mnuInActive_Click") : unsent = Texts(r.dgReminderReport, "Message")
@@ -71,7 +71,7 @@ Public Class SmsTests
                                  End Sub)
         OnOpen(Of SMSUsageReport)(Sub(u) usage = u.lblCount.Text & "=" & u.dgSMSReport.Rows.Count & Texts(u.dgSMSReport, "Message"))
         OpenSms("agent", "agent123", Sub(s)
-                                         before = s.lblQuotaUsed.Text
+                                         before = s.lblQuotaUsed.Text : text = s.txtSMSText.Text
                                          s.txtSMSTo.Text = "03001234567" : s.txtHadderMsg.Text = tag & "now"
                                          Click(s, "btnSendSMS_Click")
                                          s.chkAddReminder.Checked = True : s.dtReminderDate.Value = Date.Today.AddDays(2)
@@ -81,6 +81,7 @@ Public Class SmsTests
                                          Click(s, "btnRemindReport_Click")
                                          Click(s, "btnSMSReport_Click")
                                      End Sub)
+        StringAssert.Contains("15Apr @0230/ PK-0213 / KHI-DXB", text)
         Assert.That(d.Messages, Has.Some.StartsWith("Message saved for +923001234567, to be sent now."))
         Assert.That(d.Messages, Has.Some.StartsWith("Message saved for +923001234567, to be sent on " & Date.Today.AddDays(2).ToString("dd-MMM-yyyy")))
         Assert.AreEqual(CInt(before) - 2, CInt(after))

@@ -9,7 +9,7 @@ Public Class StartTests
             Dim f As Form1 = Boomerang.My.MyProject.Forms.Form1
             f.Show()
             Dialogs.Pump(3000, Function() f.IsDisposed)
-            Assert.That(d.Messages, Has.Member("Your GTID is not verified or you may need to sign-in again."))
+            Assert.AreEqual({"Your GTID is not verified or you may need to sign-in again."}, d.Messages.ToArray())
             Assert.IsTrue(f.IsDisposed)
         End Using
     End Sub
