@@ -12,14 +12,14 @@ Public Class ClientCategory
     End Property
     Private Sub fillCategory(ByVal ddlcategory As ComboBox)
         'Employee Data filling 
-        Dim conn As New SqlConnection(My.Settings.constr)
-        conn.Open()
-        Dim sql1 As String = "SELECT clientcategoryname FROM clientcategory WHERE insertby = @insertby"
         Dim dt1 As New DataTable
-        Dim da As New SqlClient.SqlDataAdapter(sql1, conn)
-        da.SelectCommand.Parameters.AddWithValue("@insertby", luserID.ToString)
-        da.Fill(dt1)
-        conn.Close()
+        Using conn As New SqlConnection(My.Settings.constr)
+            conn.Open()
+            Dim sql1 As String = "SELECT clientcategoryname FROM clientcategory WHERE insertby = @insertby"
+            Dim da As New SqlClient.SqlDataAdapter(sql1, conn)
+            da.SelectCommand.Parameters.AddWithValue("@insertby", luserID.ToString)
+            da.Fill(dt1)
+        End Using
 
         ddlcategory.DataSource = dt1
         ddlcategory.DisplayMember = "clientcategoryname"
@@ -33,8 +33,8 @@ Public Class ClientCategory
         If txtCategory.Text.Trim = "" Then
             MessageBox.Show("Enter Category", "Boomerang", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
+            Dim con As New SqlConnection(My.Settings.constr)
             Try
-                Dim con As New SqlConnection(My.Settings.constr)
                 con.Open()
                 Dim sql As String = "SELECT * FROM clientcategory WHERE clientcategoryname = @clientcategoryname AND insertby = @insertby"
                 Dim dt As New DataSet
@@ -63,6 +63,8 @@ Public Class ClientCategory
                 End If
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Boomerang", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                con.Dispose()
             End Try
         End If
     End Sub

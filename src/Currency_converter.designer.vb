@@ -96,7 +96,6 @@ Partial Class Currency_converter
         'txtTotalTaxes
         '
         Me.txtTotalTaxes.Location = New System.Drawing.Point(155, 56)
-        Me.txtTotalTaxes.MaxLength = 3
         Me.txtTotalTaxes.Name = "txtTotalTaxes"
         Me.txtTotalTaxes.Size = New System.Drawing.Size(132, 21)
         Me.txtTotalTaxes.TabIndex = 24
@@ -105,6 +104,7 @@ Partial Class Currency_converter
         'txtBasicFare
         '
         Me.txtBasicFare.Location = New System.Drawing.Point(155, 29)
+        Me.txtBasicFare.MaxLength = 3
         Me.txtBasicFare.Name = "txtBasicFare"
         Me.txtBasicFare.Size = New System.Drawing.Size(132, 21)
         Me.txtBasicFare.TabIndex = 20

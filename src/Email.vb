@@ -136,15 +136,15 @@ Public Class Email
         obj.emailBCC = txtBCC.Text.Trim
 
         Try
-            ' When not attaching, the logo points at the inline content id "cid:CompanyLogo".
-            ' tableHTML is reused after this send, so the Finally block always sets the src back
-            ' to the Image_Path setting.
-            If chkAttachment.Checked Then mhtfile = CreateMHT() Else tableHTML.All(0).GetElementsByTagName("img")(0).SetAttribute("src", "cid:CompanyLogo")
-
             If loadUserSettings() Then
 
                 If Not txtEmailHdr.Text.Trim = "" Then tableHTML.GetElementById("header").InnerText = txtEmailHdr.Text.Trim
                 If Not txtEmailFooter.Text.Trim = "" Then tableHTML.GetElementById("footer").InnerText = txtEmailFooter.Text.Trim
+
+                ' When not attaching, the logo points at the inline content id "cid:CompanyLogo".
+                ' tableHTML is reused after this send, so the Finally block always sets the src back
+                ' to the Image_Path setting.
+                If chkAttachment.Checked Then mhtfile = CreateMHT() Else tableHTML.All(0).GetElementsByTagName("img")(0).SetAttribute("src", "cid:CompanyLogo")
 
                 obj.tableHTML = tableHTML.All(0).OuterHtml
                 obj.emailSubject = emailSubject
@@ -179,8 +179,6 @@ Public Class Email
             End If
             obj = Nothing
 
-            If chkAttachment.Checked Then Delete_attachment_from_disk(mhtfile)
-
             ' Each block is rebuilt as an empty div that keeps its id, so GetElementById still
             ' finds "header" and "footer" on the next send and an earlier text does not carry
             ' over.
@@ -195,6 +193,7 @@ Public Class Email
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Boomerang", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If chkAttachment.Checked Then Delete_attachment_from_disk(mhtfile)
             tableHTML.All(0).GetElementsByTagName("img")(0).SetAttribute("src", oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText)
         End Try
     End Sub
@@ -216,8 +215,12 @@ Public Class Email
 
         Dim mhtfile As String = ""
         Dim emailcount As Integer = 0
+        ' The rows overwrite the shown passenger and ticket; they are put back when the group is done.
+        Dim shownPax, shownTkt As String
 
         Try
+            shownPax = tableHTML.All.Item("pax").InnerText
+            shownTkt = tableHTML.All.Item("tkt").InnerText
 
             For j As Integer = 0 To dgPaxName.Rows.Count - 1
                 Dim obj As New Business_Layer
@@ -225,12 +228,12 @@ Public Class Email
                 obj.emailCC = txtCC.Text.Trim
                 obj.emailBCC = txtBCC.Text.Trim
 
-                If chkAttachment.Checked Then mhtfile = CreateMHT() Else tableHTML.All(0).GetElementsByTagName("img")(0).SetAttribute("src", "cid:CompanyLogo")
-
                 ' The same "pax" and "tkt" elements are overwritten for each row. The subject is
                 ' built from them, for example "NAME - 1234567890123".
                 tableHTML.All.Item("pax").InnerText = dgPaxName.Rows(j).Cells("PaxName").Value
                 tableHTML.All.Item("tkt").InnerText = dgPaxName.Rows(j).Cells("TicketNo").Value
+
+                If chkAttachment.Checked Then mhtfile = CreateMHT() Else tableHTML.All(0).GetElementsByTagName("img")(0).SetAttribute("src", "cid:CompanyLogo")
 
                 obj.emailSubject = tableHTML.All.Item("pax").InnerText & " - " & tableHTML.All.Item("tkt").InnerText
 
@@ -270,6 +273,11 @@ Public Class Email
         Catch ex As Exception
             MessageBox.Show(ex.Message, ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If chkAttachment.Checked Then Delete_attachment_from_disk(mhtfile)
+            If shownTkt IsNot Nothing Then
+                tableHTML.All.Item("pax").InnerText = shownPax
+                tableHTML.All.Item("tkt").InnerText = shownTkt
+            End If
             tableHTML.All(0).GetElementsByTagName("img")(0).SetAttribute("src", oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText)
         End Try
     End Sub
@@ -295,7 +303,7 @@ Public Class Email
                     ' Index i pairs the i-th AbsNameNum with the i-th ProgramaticSSR, so each SSR
                     ' has to carry exactly one AbsNameNum.
                     If CDbl(Form1.objXmlPNR.SelectNodes("//ProgramaticSSR/AppliesToAry//AbsNameNum").Item(i).InnerText) = Passenger_No Then
-                        If Form1.objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText.Length >= 13 Then
+                        If Form1.objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText.Replace(" ", "").Length >= 13 Then
                             If InStr(Form1.objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText, "/") > 0 Then
                                 ticketNumber = Form1.objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText
 
@@ -389,8 +397,10 @@ Public Class Email
         Dim mhtFile As String = AppDomain.CurrentDomain.BaseDirectory & subject.Replace(" ", "").Replace("/", "") & ".mht"
 
         ' The logo is registered as JPEG whatever the file's own format.
-        mhtColl.add(New mhtImage(Image.FromFile(imgPath), imgPath, System.Drawing.Imaging.ImageFormat.Jpeg))
-        mhtObj.sendMHTFile(mhtObj.convertHTMLToMHTString(tableHTML.All(0).OuterHtml, mhtColl), mhtFile)
+        Using logo As Image = Image.FromFile(imgPath)
+            mhtColl.add(New mhtImage(logo, imgPath, System.Drawing.Imaging.ImageFormat.Jpeg))
+            mhtObj.sendMHTFile(mhtObj.convertHTMLToMHTString(tableHTML.All(0).OuterHtml, mhtColl), mhtFile)
+        End Using
         mhtObj = Nothing
         mhtColl = Nothing
 

@@ -90,6 +90,13 @@ Partial Public Class Form1
         ByVal e As RunWorkerCompletedEventArgs) _
         Handles backgroundWorker1.RunWorkerCompleted
 
+        ' A failed download is reported and nothing is installed.
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message, "Boomerang", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Enabled = True
+            grpUpdatePanel.Visible = False
+            Exit Sub
+        End If
 
         MessageBox.Show("Please Wait Application is restarting Now", "Boomerang", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Me.Enabled = True
@@ -112,7 +119,7 @@ Partial Public Class Form1
             End Using
 
             Dim psi As New ProcessStartInfo
-            psi.UseShellExecute = False
+            psi.UseShellExecute = True
             psi.FileName = tempFilePath & "AutoUpdate.bat"     'Filename of batch file
             psi.WorkingDirectory = ""
             psi.Verb = "runas"
@@ -246,6 +253,7 @@ Partial Public Class Form1
 
 
     Private Function getItemIndexForFareCalculation(ByVal psgrIndex_to_search As String) As Integer
+        getItemIndexForFareCalculation = -1
         Try
             If String.IsNullOrEmpty(objXmlFares.InnerXml) Then Exit Try
             Dim passenger_Node = objXmlFares.SelectSingleNode("//AgntEnteredPsgrDescInfo[ApplesToAry/AppliesTo/AbsNameNum='" & psgrIndex_to_search & "']")
@@ -265,6 +273,7 @@ Partial Public Class Form1
     End Function
 
     Private Function getItemIndexForFareCalculation(ByVal psgrIndex_to_search As String, ByVal TktNo As String) As Integer
+        getItemIndexForFareCalculation = -1
         Try
             If String.IsNullOrEmpty(objXmlFares.InnerXml) Then Exit Try
             Dim passenger_Node As XmlNode = objXmlFares.SelectSingleNode("//AdditionalPsgrFareInfo[TkNum = '" & TktNo & "'][AbsNameNum='" & psgrIndex_to_search & "']")
@@ -290,7 +299,7 @@ Partial Public Class Form1
     Private Function Return_Table_Header(ByVal table As String) As String
         If loadUserSettings() Then
             If oXmlUserSettings.GetElementsByTagName("Image_Width").Item(0).InnerText = "100" Then
-                table = table & "<td align=right colspan='4'><img border=0 src='" & oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText & "' width='100%' height='101' id='logo'></td></tr>"
+                table = table & "<tr><td align=right colspan='4'><img border=0 src='" & oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText & "' width='100%' height='101' id='logo'></td></tr>"
             Else
                 table = table & "<tr><td colspan='2'><b>" & lblIssuingAgent.Text & "</b><br>" & oXmlUserSettings.GetElementsByTagName("Address").Item(0).InnerText & "<br>" & oXmlUserSettings.GetElementsByTagName("Tel").Item(0).InnerText & "</td><td align=right colspan='2'><img border=0 src='" & oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText & "' width='" & oXmlUserSettings.GetElementsByTagName("Image_Width").Item(0).InnerText & "%' height='101' id='logo'></td></tr>"
             End If

@@ -155,7 +155,7 @@ Partial Public Class Form1
                     'Fill Ticket number from PNR
                     If CDbl(objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i)("AppliesToAry")("AppliesTo")("AbsNameNum").InnerText) = Passenger_No Then
                         ' The ticket text is in the element that follows the SSR code element.
-                        If objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText.Length >= 13 Then   'if SSR doesnt contain valid ticket number in next tag
+                        If objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText.Replace(" ", "").Length >= 13 Then   'if SSR doesnt contain valid ticket number in next tag
                             If Not ddlTicketNo.Items.Contains(objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText.Replace(" ", "").Substring(0, 13)) Then
                                 If InStr(objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText, "/") > 0 Then
                                     sVNDRPNR = objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText
@@ -245,12 +245,10 @@ Partial Public Class Form1
 
         'Remove dupilcate Ticket No's
         For iIndex = 0 To ddlTicketNo.Items.Count - 1
-            ' Items are compared after Trim. Only one later copy is removed per item before moving
-            ' on.
-            For iAfterID = iIndex + 1 To ddlTicketNo.Items.Count - 1
+            ' Items are compared after Trim. Every later copy is removed, from the last one back.
+            For iAfterID = ddlTicketNo.Items.Count - 1 To iIndex + 1 Step -1
                 If ddlTicketNo.Items.Item(iIndex).ToString.Trim = ddlTicketNo.Items.Item(iAfterID).ToString.Trim Then
                     ddlTicketNo.Items.RemoveAt(iAfterID)
-                    Exit For
                 End If
             Next
         Next

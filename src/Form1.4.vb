@@ -165,11 +165,10 @@ Partial Public Class Form1
         ' example, RateAmt 12500 with RateDecPos 2 and currency USD gives USD125.00. If RateDecPos
         ' failed to convert it stays 0, and the result is 12500 with a trailing point.
         lRate = lRateCurr & lSegment.Item("RateAmt").InnerText.Insert(HotelsLen - RateDecPos, ".")
-        ' The leading // makes this search run from the document root, so the first Fld with ID TR
-        ' anywhere in the PNR is used, whichever node NextSibling returns. The hotel's RateDecPos
-        ' places its decimal point.
-        TotalFareLen = lSegment.NextSibling.SelectSingleNode("//Fld[ID='TR']/Contents").InnerText.Length
-        lTotalFare = lSegment.NextSibling.SelectSingleNode("//Fld[ID='TR']/Contents").InnerText.Insert(TotalFareLen - RateDecPos, ".")
+        ' The Fld with ID TR is read from the node after the hotel segment, its optional fields.
+        ' The hotel's RateDecPos places its decimal point.
+        TotalFareLen = lSegment.NextSibling.SelectSingleNode("Fld[ID='TR']/Contents").InnerText.Length
+        lTotalFare = lSegment.NextSibling.SelectSingleNode("Fld[ID='TR']/Contents").InnerText.Insert(TotalFareLen - RateDecPos, ".")
         lFlightStatus = objLocalData.DecodeSegmentStatus(lSegment.Item("Status").InnerText)
 
         'changes end middle ware
@@ -217,8 +216,8 @@ Partial Public Class Form1
         ToTime = lSegment.Item("EndTm").InnerText.PadLeft(4, "0")
         lNoOfCars = lSegment.Item("NumCars").InnerText
         lCarType = lSegment.Item("CarType").InnerText
-        ' This entry is looked up by the fixed code ECAR, not taken from CarType.
-        lCarType = lCarType & "-" & oXmlMISCData.SelectSingleNode("//misc[code='ECAR']/name").InnerText
+        ' The whole CarType code is looked up first.
+        lCarType = lCarType & "-" & oXmlMISCData.SelectSingleNode("//misc[code='" & lSegment.Item("CarType").InnerText & "']/name").InnerText
         ' Characters two, three and four of CarType are looked up in the CCC, CTD and CAF
         ' categories. A CarType shorter than four characters makes Substring fail, the statement
         ' is skipped, and the name stops at the parts already added.
@@ -229,9 +228,9 @@ Partial Public Class Form1
         lConfNo = lSegment.Item("ConfNum").InnerText
         Dim lDecPos As Integer
         lDecPos = lSegment.Item("DecPos").InnerText
-        ' The leading // searches the whole PNR, and the AT contents are shown unchanged, with no
-        ' decimal point inserted.
-        lRate = lSegment.NextSibling.SelectSingleNode("//Fld[ID='AT']/Contents").InnerText
+        ' The AT field of the car segment's optional fields is shown unchanged, with no decimal
+        ' point inserted.
+        lRate = lSegment.NextSibling.SelectSingleNode("Fld[ID='AT']/Contents").InnerText
 
         lFlightStatus = objLocalData.DecodeSegmentStatus(lSegment.Item("Status").InnerText)
         strItinerary = strItinerary & _

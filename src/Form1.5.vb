@@ -84,8 +84,8 @@ Partial Public Class Form1
                     If objXmlTicket.GetElementsByTagName("TextMsg").Item(i).InnerText.Substring(4, 4).Trim <> "" Then
                         dRow = dtETicket.NewRow
                         ' The coupon number is at position 61 and is read only when the line is
-                        ' longer than 60.
-                        If objXmlTicket.GetElementsByTagName("TextMsg").Item(i).InnerText.Length > 60 Then
+                        ' longer than 61.
+                        If objXmlTicket.GetElementsByTagName("TextMsg").Item(i).InnerText.Length > 61 Then
                             ETableString = ETableString + "<td align='center'>" + _
                                         objXmlTicket.GetElementsByTagName("TextMsg").Item(i).InnerText.Substring(61, 1) + "</td>"
                         Else
@@ -204,7 +204,7 @@ Partial Public Class Form1
         _date = New Date(Year, Month, Day)
         lblDate.Text = _date.ToShortDateString
 
-        If loadUserSettings() = True Then
+        If loadUserSettings() = True Or objXmlPNR.GetElementsByTagName("OwningAgncyName").Item(0).InnerText <> "" Then
 
             ' The owning agency from the PNR takes priority. The name from the user settings is
             ' used only when that is empty and the settings load.
@@ -350,7 +350,7 @@ Partial Public Class Form1
                 If CDbl(objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i)("AppliesToAry").Item("AppliesTo").Item("AbsNameNum").InnerText) = ddlPsgrName.SelectedIndex Then
                     If objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).Item("SegNum").InnerText = segNum Then
                         retVal = "<td>Meal:</td><td>" & _
-                                oLocalDat.DecodeSSRType(objXmlPNR.GetElementsByTagName("SSRCode").Item(i).InnerText) & "</td>"
+                                oLocalDat.DecodeSSRType(objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).Item("SSRCode").InnerText) & "</td>"
                         Exit For
                     End If
                 End If
@@ -435,7 +435,7 @@ Partial Public Class Form1
     End Function
 
     Private Sub setToolTips(ByVal flag As Boolean)
-        Dim oToolTip As New ToolTip
+        Static oToolTip As New ToolTip
 
         oToolTip.AutoPopDelay = 5000
         oToolTip.InitialDelay = 0
@@ -504,6 +504,7 @@ Partial Public Class Form1
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         'Check Update Button for Flashing utility
+        Dim shownImage As Image = btnUpdate.Image
 
         If Timer1.Tag = True Then
             btnUpdate.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(System.AppDomain.CurrentDomain.BaseDirectory & "\" & "Images\NewUpdate-32x32-gray.png")))
@@ -512,6 +513,7 @@ Partial Public Class Form1
             btnUpdate.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(System.AppDomain.CurrentDomain.BaseDirectory & "\" & "Images\NewUpdate-32x32.png")))
             Timer1.Tag = True
         End If
+        If shownImage IsNot Nothing Then shownImage.Dispose()
 
     End Sub
 

@@ -34,13 +34,14 @@ Partial Public Class Form1
     End Sub
     Private Sub ddlTicketNo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ddlTicketNo.SelectedIndexChanged
         If ddlTicketNo.SelectedIndex > 0 Then
-            ' Any failure from here on is skipped. The steps below then run on whatever
-            ' objXmlTicket already held.
+            ' Any failure from here on is skipped. The steps below then run on an empty
+            ' objXmlTicket when the ticket could not be loaded.
             On Error Resume Next
+            objXmlTicket.RemoveAll()
             Dim objViewpoint As Object = CreateObject("Viewpoint.ViewpointSrv")
             Dim TicketXML As String
             ' The first 13 characters of the selected item are passed as the ticket number. Items
-            ' shorter than 13 characters throw, and the error is skipped.
+            ' shorter than 13 characters throw, and the error is skipped with no ticket loaded.
             TicketXML = objViewpoint.GetAdditionalDocProdInfo(2, ddlTicketNo.SelectedItem.ToString.Substring(0, 13))
             objXmlTicket.LoadXml(TicketXML)
             Refresh_Currency_Fields()
@@ -327,17 +328,17 @@ Partial Public Class Form1
             ' The usage row is written after the preview is built. If the insert throws, the Catch
             ' shows the message and the SMS question is never asked.
             Dim UserPCC As String = getUserPCC()
-            Dim SqlConnection1 As SqlConnection = New SqlConnection(My.Settings.constr)
-            SqlConnection1.Open()
-            Dim SqlQuery As String = "INSERT into boomerangstats(gtdid,pcc,ticketno) VALUES(@gtdid,@pcc,@ticketno)"
-            Dim SqlCommand1 As SqlCommand = New SqlCommand(SqlQuery, SqlConnection1)
-            ' If(x, "") gives every parameter a non-null value, so the INSERT always has all
-            ' three.
-            SqlCommand1.Parameters.AddWithValue("@gtdid", If(Business_Layer.GTID, ""))
-            SqlCommand1.Parameters.AddWithValue("@pcc", If(UserPCC, ""))
-            SqlCommand1.Parameters.AddWithValue("@ticketno", tkt_No)
-            SqlCommand1.ExecuteNonQuery()
-            SqlConnection1.Close()
+            Using SqlConnection1 As SqlConnection = New SqlConnection(My.Settings.constr)
+                SqlConnection1.Open()
+                Dim SqlQuery As String = "INSERT into boomerangstats(gtdid,pcc,ticketno) VALUES(@gtdid,@pcc,@ticketno)"
+                Dim SqlCommand1 As SqlCommand = New SqlCommand(SqlQuery, SqlConnection1)
+                ' If(x, "") gives every parameter a non-null value, so the INSERT always has all
+                ' three.
+                SqlCommand1.Parameters.AddWithValue("@gtdid", If(Business_Layer.GTID, ""))
+                SqlCommand1.Parameters.AddWithValue("@pcc", If(UserPCC, ""))
+                SqlCommand1.Parameters.AddWithValue("@ticketno", tkt_No)
+                SqlCommand1.ExecuteNonQuery()
+            End Using
 
             If MessageBox.Show("Do you want to send SMS?", _
                                 "Boomerang", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
@@ -401,10 +402,10 @@ Partial Public Class Form1
 
     Private Sub txtBasicFare_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBasicFare.TextChanged, txtTotalFare.TextChanged, txtTotalTaxes.TextChanged
         Dim sender_current_val As TextBox = CType(sender, TextBox)
-        ' CInt rounds to a whole number, and the result is shown with two decimals and thousands
-        ' separators, so 1234.6 shows as "1,235.00". Setting Text raises this handler again. The
+        ' A number is shown with two decimals and thousands separators, so 1234.6 shows as
+        ' "1,234.60"; other text is left as typed. Setting Text raises this handler again. The
         ' second pass yields the same text, so it does not repeat further.
-        If sender_current_val.Text.Trim <> "" Then sender_current_val.Text = Format(CInt(sender_current_val.Text), "#,###.00")
+        If IsNumeric(sender_current_val.Text) Then sender_current_val.Text = Format(CDbl(sender_current_val.Text), "#,###.00")
     End Sub
 
 #End Region
@@ -505,9 +506,8 @@ Partial Public Class Form1
             ' When the service returns nothing, the user settings and air class file versions are
             ' checked instead.
             If Not ds Is Nothing Then
-                ' Versions are compared as text after the dots are removed. For example, "1.2.0"
-                ' against "1.1.9" compares "120" with "119".
-                If Replace(ds.Tables(0).Rows(0)("AppVersion"), ".", "") > Replace(Curr_Ver, ".", "") Then
+                ' Versions are compared part by part, so "1.10.0" is newer than "1.9.0".
+                If New Version(ds.Tables(0).Rows(0)("AppVersion")) > New Version(Curr_Ver) Then
                     MainAppUrl = CStr(ds.Tables(0).Rows(0)("URL"))
                 End If
             Else

@@ -25,7 +25,7 @@ Partial Public Class Form1
         If dsAppAd Is Nothing Then
             dsAppAd = SMS.Return_Application_Default_Ad(AppID)
         End If
-        If dsAppAd.Tables.Count > 0 Then
+        If dsAppAd IsNot Nothing AndAlso dsAppAd.Tables.Count > 0 Then
             If Not Directory.Exists(Application.StartupPath & "\Ads\") Then
                 Directory.CreateDirectory(Application.StartupPath & "\Ads")
                 Download_Ad(dsAppAd.Tables(0), AppID)
@@ -153,7 +153,7 @@ Partial Public Class Form1
             FileName = GetAbsolute_FName(FileName)
             dsFilever = SMS.Check_File_Version(ApplicationID, FileName)
             If dsFilever IsNot Nothing Then
-                If Replace(dsFilever.Tables(0).Rows(0)("AppVersion"), ".", "") > Replace(Curr_Ver, ".", "") Then
+                If New Version(dsFilever.Tables(0).Rows(0)("AppVersion")) > New Version(Curr_Ver) Then
                     Download_File(dsFilever.Tables(0).Rows(0)("URL"))
                 End If
             End If
@@ -512,6 +512,7 @@ Partial Public Class Form1
             End If
             WCFile.DownloadFile(URL, DownloadPath & "\" & FileName)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class

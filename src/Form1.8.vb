@@ -20,8 +20,10 @@ Partial Public Class Form1
         Dim objMHT As mht
         Dim fc As New mhtImageCollection
         objMHT = New mht
-        fc.add(New mhtImage(Drawing.Image.FromFile(sPath), sPath, Drawing.Imaging.ImageFormat.Jpeg))
-        objMHT.sendMHTFile(objMHT.convertHTMLToMHTString(WebBrowser1.DocumentText, fc), "Booking.mht")
+        Using logo As Drawing.Image = Drawing.Image.FromFile(sPath)
+            fc.add(New mhtImage(logo, sPath, Drawing.Imaging.ImageFormat.Jpeg))
+            objMHT.sendMHTFile(objMHT.convertHTMLToMHTString(WebBrowser1.DocumentText, fc), "Booking.mht")
+        End Using
 
 
     End Sub
@@ -99,9 +101,10 @@ Partial Public Class Form1
                     ' OPArray is the last index here, so OPArray - 2 is the third token from the
                     ' end.
                     AgentPCC = AgentPCC1.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(OPArray - 2)
-                    ' InStr is 1-based and returns 0 when "/" is absent.
+                    ' InStr is 1-based and returns 0 when "/" is absent; as a start index it keeps
+                    ' the text after the slash.
                     If InStr(AgentPCC, "/") > 0 Then
-                        AgentPCC = AgentPCC.Substring(AgentPCC.Length - InStr(AgentPCC, "/") - 1)
+                        AgentPCC = AgentPCC.Substring(InStr(AgentPCC, "/"))
                     End If
                     Exit For
                 ElseIf AgentPCC1.Contains(" AG ") Then

@@ -43,19 +43,21 @@ Imports System.Xml
         oXmlTr.Read()
         Dim sAction As String = oXmlTr.Read()
 
-        ' Walks the Button elements; each must begin with Picture then ToolTip, or
-        ' ReadElementString throws.
+        ' Walks the Button elements until the Boomerang one is found; each must begin with
+        ' Picture and hold a ToolTip, or ReadElementString throws.
         While Not oXmlTr.EOF
-            oXmlTr.Read()
+            oXmlTr.ReadToFollowing("Button")
             If Not oXmlTr.IsStartElement Then
                 Exit While
             End If
             oXmlTr.Read()
             Dim sPicture = oXmlTr.ReadElementString("Picture")
+            If oXmlTr.LocalName <> "ToolTip" Then oXmlTr.ReadToNextSibling("ToolTip")
             Dim sToolTip = oXmlTr.ReadElementString("ToolTip")
             sAction = " Picture: " & sPicture & " ToolTip: " & sToolTip
-            If sToolTip = "<![CDATA[Boomerang]]>" Then
+            If sToolTip = "Boomerang" Then
                 blnFound = True
+                Exit While
             Else
                 blnFound = False
             End If
@@ -64,7 +66,7 @@ Imports System.Xml
         ' Closed before the same file is loaded and overwritten below.
         oXmlTr.Close()
 
-        If sAction <> "" Then
+        If Not blnFound Then
             Dim oXD As XmlDocument = New XmlDocument()
             oXD.Load("C:\fp\swdir\vptoolbar.XML")
             Dim head As XmlNode
@@ -116,7 +118,7 @@ Imports System.Xml
         domPNR.Load("C:\fp\swdir\vptoolbar.XML")
         Dim x As XmlNodeList = domPNR.SelectNodes("/ViewpointToolbar/Buttons/Button")
 
-        For Each itemNode As XmlNode In x
+        For Each itemNode As XmlNode In x.Cast(Of XmlNode)().ToList()
             strACT = itemNode.SelectSingleNode("Action").InnerText
             If strACT = "c:\fp\swdir\Boomerang\boomerang.exe" Then
                 itemNode.ParentNode.RemoveChild(itemNode)

@@ -59,7 +59,7 @@ Public Class PromotionSMS
         Dim conSql As New SqlConnection(My.Settings.constr)
         conSql.Open()
 
-        Dim Sql As String = "SELECT clientname as ClientName,clientnumber as ClientNumber,clientcategoryid as ClientCategory FROM clientcontact WHERE insertby = @insertby and clientcategoryid Like '%' + @filter + '%'"
+        Dim Sql As String = "SELECT clientname as ClientName,clientnumber as ClientNumber,clientcategoryid as ClientCategory FROM clientcontact WHERE insertby = @insertby and (clientcategoryid = @filter or @filter = '%')"
         Dim dTable As New DataTable
         Dim daCa As New SqlDataAdapter(Sql, conSql)
         daCa.SelectCommand.Parameters.AddWithValue("@insertby", If(luserID, String.Empty))
@@ -119,8 +119,7 @@ Public Class PromotionSMS
             fillgridView(DataGridView1, ddlClientCategory.SelectedValue)
 
         Else
-            ' With "%" the LIKE pattern becomes '%%%', which matches every non-null category of
-            ' this user.
+            ' "%" stands for every category of this user.
             fillgridView(DataGridView1, "%")
         End If
         ' Every freshly loaded contact starts selected.
@@ -145,8 +144,8 @@ Public Class PromotionSMS
             MsgBox("Please Enter Message Text", MsgBoxStyle.Critical, Common.ApplicationName)
         Else
             If rbSendIndivisual.Checked = True And txtSmsTo.Text <> "" And txtMsg.Text <> "" Then
-                ' Sending is blocked only when the quota is below zero.
-                If quota < 0 Then
+                ' Sending is blocked when no quota is left.
+                If quota <= 0 Then
                     MsgBox("You have used all your messages!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Boomerang")
                     Exit Sub
                 End If
@@ -157,7 +156,7 @@ Public Class PromotionSMS
                 For i As Integer = 0 To DataGridView1.Rows.Count - 1
                     If DataGridView1(0, i).Value = True Then
                         count = count + 1
-                        If quota < 0 Then
+                        If quota <= 0 Then
                             ' The row at i and every selected row after it are left unsent.
                             MsgBox("SMS not sent to " + DataGridView1(2, i).Value + " and below selected numbers in list" & vbCrLf & "You have used all your messages!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Boomerang")
                             Exit Sub

@@ -55,11 +55,17 @@ Public Class ReminderReport
         dgReminderReport.DataSource = Nothing
         Dim ds As DataSet
         Dim obj As New Boomerang.SMS_webservice.Service
-        ds = obj.ReminderReport(CStr(UserID), CStr(Password), ReminderStatus)
-        ' Only the first table is shown; with no rows the grid stays empty.
-        If ds.Tables(0).Rows.Count > 0 Then
-            dgReminderReport.DataSource = ds.Tables(0)
-        End If
+        Try
+            ds = obj.ReminderReport(CStr(UserID), CStr(Password), ReminderStatus)
+            ' Only the first table is shown; with no dataset, no table or no rows the grid stays empty.
+            If ds IsNot Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0 Then
+                dgReminderReport.DataSource = ds.Tables(0)
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            obj.Dispose()
+        End Try
     End Sub
 
 End Class

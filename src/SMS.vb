@@ -188,19 +188,22 @@ Public Class SMS
         Dim objConnection As New SqlConnection(My.Settings.constr)
         Dim objadp As SqlDataAdapter
         Dim dSet As New DataSet
-        objConnection.Open()
+        Try
+            objConnection.Open()
 
-        Dim SQLString As String = "select username,password from maskingsms " _
-                & "where userid = @userid and status = 'Active'"
-        objadp = New SqlDataAdapter(SQLString, objConnection)
-        objadp.SelectCommand.Parameters.AddWithValue("@userid", txtUserID.Text)
-        objadp.Fill(dSet)
-        objConnection.Close()
+            Dim SQLString As String = "select username,password from maskingsms " _
+                    & "where userid = @userid and status = 'Active'"
+            objadp = New SqlDataAdapter(SQLString, objConnection)
+            objadp.SelectCommand.Parameters.AddWithValue("@userid", txtUserID.Text)
+            objadp.Fill(dSet)
+        Finally
+            objConnection.Close()
+        End Try
 
         If dSet.Tables(0).Rows.Count > 0 Then
             Dim response As HttpWebResponse = Nothing
             Try
-                Dim url As String = "http://sms-gateway.example/api/balance?username=" + dSet.Tables(0).Rows(0)(0) + "&password=" + dSet.Tables(0).Rows(0)(1)
+                Dim url As String = "http://sms-gateway.example/api/balance?username=" + Uri.EscapeDataString(dSet.Tables(0).Rows(0)(0)) + "&password=" + Uri.EscapeDataString(dSet.Tables(0).Rows(0)(1))
                 Dim request As HttpWebRequest = HttpWebRequest.Create(url)
                 response = request.GetResponse
                 Dim stream As Stream = response.GetResponseStream
@@ -211,6 +214,8 @@ Public Class SMS
                 End If
             Catch ex As Exception
 
+            Finally
+                If response IsNot Nothing Then response.Close()
             End Try
         End If
 
@@ -385,6 +390,7 @@ Public Class SMS
             End If
 
         Catch ex As SoapException
+            MsgBox(ex.Message)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -59,10 +59,11 @@ Partial Public Class Settings
     End Sub
 
     ''' <summary>
-    ''' This checks the in-memory oXmlAirClass, not the file that the save and delete handlers
-    ''' reload from disk. The match is exact and case-sensitive on both CXR and CLASS.
+    ''' This checks oXmlAirClass, read again from the file once the save and delete handlers
+    ''' have written it. The match is exact and case-sensitive on both CXR and CLASS.
     ''' </summary>
     Private Function IsExist_AirlineData(ByVal AirlineCode As String, ByVal ClassCode As String) As Boolean
+        loadAirClassFile()
         If oXmlAirClass.SelectNodes("//ITEM[CXR='" & AirlineCode & _
         "'][CLASS='" & ClassCode & "']").Count > 0 Then
             Return True
@@ -136,9 +137,9 @@ Partial Public Class Settings
         ' COMMISSION per carrier.
         remNewData = remXMLdoc.CreateElement("ITEM")
         remNewClass = remXMLdoc.CreateElement("CLASS")
-        remNewClass.InnerText = txtClassCode.Text
+        remNewClass.InnerText = txtClassCode.Text.Trim()
         remNewCxr = remXMLdoc.CreateElement("CXR")
-        remNewCxr.InnerText = txtAirlineInfo.Text
+        remNewCxr.InnerText = txtAirlineInfo.Text.Trim()
         remNewCom = remXMLdoc.CreateElement("COMMISSION")
         remNewCom.InnerText = ""
         remParentClass = remXMLdoc.CreateElement("PARENTCLASS")

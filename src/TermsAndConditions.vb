@@ -5,9 +5,9 @@ Public Class TermsAndConditions
         ' Empty text saves nothing and keeps the dialog open.
         If txtTermsAndConditions.Text <> "" Then
             Form1.Terms_Of_Service = ""
-            ' Only the piece after the last "!" is kept, so the saved text is whatever follows the
-            ' final font marker.
-            Dim s() As String = System.Text.RegularExpressions.Regex.Replace(txtTermsAndConditions.Rtf, "\\f0\\fs\d+", "!!!").Replace("\par", "<br />").Split("!"c)
+            ' Only the piece after the last font marker is kept, so the saved text is whatever
+            ' follows it.
+            Dim s() As String = System.Text.RegularExpressions.Regex.Replace(txtTermsAndConditions.Rtf, "\\f0\\fs\d+", ControlChars.NullChar).Replace("\par", "<br />").Split(ControlChars.NullChar)
             ' Drops the first character and the last three; a remainder shorter than three
             ' characters throws.
             strTerms = s(s.Length - 1).Substring(1, s(s.Length - 1).Length - 4)

@@ -78,3 +78,43 @@ Public Module Behind
         Return f
     End Function
 End Module
+
+' Test helper: a web server on a free loopback port that answers every request with one status and
+' body, and keeps each request's query. As a proxy it also takes requests for other hosts.
+Public Class WebStub
+    Implements IDisposable
+
+    Public ReadOnly Url As String
+    Public ReadOnly Queries As New List(Of Specialized.NameValueCollection)
+    Private ReadOnly listener As New Net.HttpListener
+
+    Public Sub New(ByVal status As Integer, ByVal body As String)
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        Url = "http://127.0.0.1:" & CType(probe.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        probe.Stop()
+        listener.Prefixes.Add(Url.Replace("127.0.0.1", "+"))
+        listener.Start()
+        Dim serve As New Threading.Thread(Sub()
+                                               Try
+                                                   Do
+                                                       Dim c As Net.HttpListenerContext = listener.GetContext()
+                                                       SyncLock Queries
+                                                           Queries.Add(c.Request.QueryString)
+                                                       End SyncLock
+                                                       Dim data As Byte() = Text.Encoding.UTF8.GetBytes(body)
+                                                       c.Response.StatusCode = status
+                                                       c.Response.ContentType = "text/xml; charset=utf-8"
+                                                       c.Response.OutputStream.Write(data, 0, data.Length)
+                                                       c.Response.Close()
+                                                   Loop
+                                               Catch ex As Exception ' listener stopped
+                                               End Try
+                                           End Sub) With {.IsBackground = True}
+        serve.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        listener.Close()
+    End Sub
+End Class

@@ -99,6 +99,13 @@ Public Class EmailTests
         Return mails(mail).Replace("=" & vbLf, "").Replace("=3D", "=")
     End Function
 
+    Private Function Attached(ByVal mail As Integer) As String ' the MHT file of a mail, decoded
+        Dim part As Match = Regex.Match(mails(mail), "filename=KHANAHMEDMR-2141234567890\.mht\n\n([A-Za-z0-9+/=\n]+)")
+        Dim mht As String = Text.Encoding.ASCII.GetString(Convert.FromBase64String(part.Groups(1).Value.Replace(vbLf, "")))
+        Return mht.Replace("=" & vbCrLf, "").Replace("=" & vbLf, "").Replace("=3D", "=") ' quoted-printable decoded
+
+    End Function
+
     Private Function Outbox(ByVal pattern As String) As String()
         Return If(Directory.Exists(box), Directory.GetFiles(box, pattern), New String() {})
     End Function
@@ -125,13 +132,14 @@ Public Class EmailTests
     Public Sub Smtp_AttachesTheTicketAsMhtAndDeletesTheFile()
         Mail(Sub(em)
                  em.chkAttachment.Checked = True
+                 em.txtEmailHdr.Text = "Dear Ahmed"
                  em.btnSendMail.PerformClick()
              End Sub)
         Assert.That(d.Messages, Has.Member("Email Sent"))
-        Dim part As Match = Regex.Match(mails(0), "filename=KHANAHMEDMR-2141234567890\.mht\n\n([A-Za-z0-9+/=\n]+)")
-        Dim mht As String = Text.Encoding.ASCII.GetString(Convert.FromBase64String(part.Groups(1).Value.Replace(vbLf, "")))
+        Dim mht As String = Attached(0)
         StringAssert.Contains("multipart/related", mht)
         StringAssert.Contains("KHAN AHMED MR", mht)
+        StringAssert.Contains("Dear Ahmed", mht)
         StringAssert.Contains("Content-Type: image/jpeg", mht)
         Assert.IsFalse(File.Exists(exe & "KHANAHMEDMR-2141234567890.mht"))
     End Sub
@@ -195,6 +203,17 @@ Public Class EmailTests
         StringAssert.Contains("Best Regards.", memo)
         StringAssert.Contains("KHAN AHMED MR", File.ReadAllText(Outbox("*KHANAHMEDMR-2141234567890.mht").Single()))
         Assert.IsFalse(File.Exists(exe & "KHANAHMEDMR-2141234567890.mht"))
+        ' The memo without an attachment carries its body; so does the plain overload and the HTTP form.
+        Dim notes As New Business_Layer With {.emailTo = "desk@example.pk", .emailCC = "", .emailSubject = "Plain", .tableHTML = "<p>Itinerary</p>",
+                                              .lotus_Server = "mail01/Travel", .lotus_Database = "mail\agent.nsf", .lotus_Password = ""}
+        notes.SendMail_using_LotusNotes("", "")
+        notes.SendMail_using_LotusNotes("")
+        Call New TelbeTia.LotusNotesClass().lotus_HTTP("", "mail01/Travel", "mail\agent.nsf", "desk@example.pk", "Plain", "<p>Itinerary</p>", "")
+        Dim plain = Outbox("*.txt").Select(Function(m) File.ReadAllText(m)).Where(Function(m) m.Contains("Subject: Plain")).ToList()
+        Assert.AreEqual(3, plain.Count)
+        Assert.That(plain, Has.Some.Contains("Best Regards."))
+        Assert.That(plain, Has.Exactly(2).Contains("<p>Itinerary</p>"))
+        Assert.Throws(Of Runtime.InteropServices.COMException)(Sub() Call New TelbeTia.LotusNotesClass().lotus_HTTP("", "", "", "desk@example.pk", "Plain", "", ""))
     End Sub
 
     <Test()> _
@@ -206,13 +225,18 @@ Public Class EmailTests
                      rows.Add(row.Cells("PaxName").Value & " " & row.Cells("TicketNo").Value)
                  Next
                  em.btnGroupEmail.PerformClick()
+                 em.btnSendMail.PerformClick() ' then the selected passenger alone
+                 em.chkAttachment.Checked = True
+                 em.btnGroupEmail.PerformClick()
                  Setting("EmailSettings").Attributes("Default").Value = "1"
                  em.btnGroupEmail.PerformClick()
              End Sub)
         Assert.AreEqual(New String() {"KHAN AHMED MR 2141234567890", "KHAN SARA MRS 2141234567891"}, rows)
-        Assert.AreEqual(2, mails.Count)
+        Assert.AreEqual(5, mails.Count)
         StringAssert.Contains("Subject: KHAN SARA MRS - 2141234567891", mails(1))
         StringAssert.Contains("<td id='pax' align='left'>KHAN SARA MRS</td>", Html(1))
+        StringAssert.Contains("<td id='pax' align='left'>KHAN AHMED MR</td>", Html(2))
+        StringAssert.Contains("<td id='pax' align='left'>KHAN SARA MRS</td>", Attached(4))
         Assert.That(d.Messages, Has.Member("2 emails successfully sent to AHMED.KHAN@EXAMPLE.COM,SARA.KHAN@EXAMPLE.NET,"))
         StringAssert.StartsWith("Group Email doesn't work with MS-Outlook", d.Messages.Last())
     End Sub

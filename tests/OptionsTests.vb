@@ -104,14 +104,14 @@ Public Class OptionsTests
             Dim s As New Settings()
             s.Show()
             s.tbSettings.SelectedTab = s.C1DockingTabPage5
-            For Each row In {"EK|F|First", "PK|Y|Economy", "EK||First"}
+            For Each row In {"EK|F|First", "EK|F|First", "PK|Y|Economy", "EK||First"}
                 s.btnAddAirData.PerformClick()
                 Dim p = row.Split("|"c)
                 s.txtAirlineInfo.Text = p(0) : s.txtClassCode.Text = p(1) : s.txtClassName.Text = p(2)
                 s.btnSaveAirData.PerformClick()
                 s.btnCancelAirData.PerformClick()
             Next
-            Assert.AreEqual({"Airline settings saved.", "Airline with specified class already exists.", "Airline and/or class code missing."}, d.Messages)
+            Assert.AreEqual({"Airline settings saved.", "Airline with specified class already exists.", "Airline with specified class already exists.", "Airline and/or class code missing."}, d.Messages)
             Assert.AreEqual("First", Doc(DL & "AirClass.xml").SelectSingleNode("//ITEM[CXR='EK'][CLASS='F']/PARENTCLASS").InnerText)
             s.Close()
             s = New Settings()
@@ -131,13 +131,13 @@ Public Class OptionsTests
         Dim t = P.Forms.TermsAndConditions
         t.btnSave.PerformClick()
         Assert.IsTrue(t.Visible, "empty terms keep the dialog open")
-        t.txtTermsAndConditions.Text = "Refunds within 30 days." & vbLf & "No name changes."
+        t.txtTermsAndConditions.Text = "Refunds within 30 days!" & vbLf & "No name changes."
         t.btnSave.PerformClick()
         Assert.IsFalse(t.Visible)
-        Assert.AreEqual("Refunds within 30 days.<br />No name changes.<br />", f.Terms_Of_Service.Replace(vbCr, "").Replace(vbLf, ""))
+        Assert.AreEqual("Refunds within 30 days!<br />No name changes.<br />", f.Terms_Of_Service.Replace(vbCr, "").Replace(vbLf, ""))
         Dialogs.CallPrivate(f, "btnTermsCondition_Click", Nothing, EventArgs.Empty)
         t = P.Forms.TermsAndConditions
-        Assert.That(t.txtTermsAndConditions.Text, Does.StartWith("Refunds within 30 days.").And.EndWith("No name changes."))
+        Assert.That(t.txtTermsAndConditions.Text, Does.StartWith("Refunds within 30 days!").And.EndWith("No name changes."))
         t.btnReset.PerformClick()
         Assert.AreEqual("", f.Terms_Of_Service)
         t.Close()
@@ -174,8 +174,24 @@ Public Class OptionsTests
             End Sub
             loadUserSettings()
             oXmlUserSettings.GetElementsByTagName("Updates_DownloadFolder").Item(0).InnerText = dir
+            ' A download that fails is reported; nothing is installed and the program goes on.
+            GetType(Form1).GetField("MainAppUrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, "http://127.0.0.1:8081/files/Missing.msi")
+            d.Answer = Function(text) If(text.StartsWith("New Updates are available!"), DialogResult.Yes, DialogResult.OK)
+            Click(f.ToolStrip1, d, "btnUpdate")
+            Dialogs.Pump(10000, Function() d.Messages.Count > 1)
+            Assert.That(d.Messages(1), Does.Contain("404"))
+            Assert.IsFalse(File.Exists(dir & "/AutoUpdate.bat"))
+            Assert.IsTrue(f.Enabled And f.Visible)
+            d.Messages.Clear()
+            GetType(Form1).GetField("MainAppUrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, "")
+            d.OnDialog = Sub(g)
+                shown = g.Name
+                g.Close()
+            End Sub
             Dialogs.CallPrivate(f, "Check_AppVer", "BOOM", "1.0.0.0")
             Assert.AreEqual("", shown, "same version: nothing offered")
+            Dialogs.CallPrivate(f, "Check_AppVer", "BOOM", "10.0")
+            Assert.AreEqual("", shown, "newer version here: nothing offered")
             Dialogs.CallPrivate(f, "Check_AppVer", "BOOM", "0.9.0.0")
             Dialogs.Pump(10000, Function() d.Messages.Count > 0)
             Assert.AreEqual("AutoUpdateMsg", shown)
@@ -199,6 +215,10 @@ Public Class OptionsTests
             loadUserSettings()
             Dialogs.CallPrivate(f, "Check_AppVer", "NONE", "1.0.0.0")
             Assert.AreEqual("9.9", Doc(DL & "AirClass.xml").SelectSingleNode("//VERSION").InnerText)
+            File.WriteAllText(DL & "AirClass.xml", File.ReadAllText(DL & "AirClass.xml").Replace("<VERSION>9.9<", "<VERSION>9.10<"))
+            flgAirClass = False
+            Dialogs.CallPrivate(f, "Check_AppVer", "NONE", "1.0.0.0")
+            Assert.AreEqual("9.10", Doc(DL & "AirClass.xml").SelectSingleNode("//VERSION").InnerText, "a newer file is kept")
             Assert.IsEmpty(d.Messages)
             f.Close()
         End Using
@@ -235,6 +255,12 @@ Public Class OptionsTests
             Dim b = Doc(xml).SelectSingleNode("/ViewpointToolbar/Buttons/Button[2][ToolTip='Boomerang']")
             Assert.AreEqual("c:\fp\swdir\Boomerang\boomerang.exe", b("Action").InnerText)
             Assert.AreEqual("C:\fp\swdir\Boomerang\images\Boomerang.bmp", b("Picture").InnerText)
+            inst.Install(state) ' again: the button is there already
+            Dim twice = Doc(xml)
+            Assert.AreEqual(1, twice.SelectNodes("//Button[ToolTip='Boomerang']").Count)
+            ' Buttons left by earlier installs all go.
+            twice.SelectSingleNode("//Buttons").AppendChild(twice.SelectSingleNode("//Button[ToolTip='Boomerang']").Clone())
+            twice.Save(xml)
             inst.Uninstall(state)
             Assert.AreEqual(before, Doc(xml).OuterXml)
         Finally

@@ -1,4 +1,5 @@
 Imports NUnit.Framework
+Imports System.Data.SqlClient
 
 ' Jobs 10 to 14: SMS login, send, reminder and quota; reminder and usage reports; client
 ' categories and contacts; promotion SMS to a category. Forms open as the program opens them.
@@ -61,13 +62,36 @@ Public Class SmsTests
         Return String.Join("|", CType(grid.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) r(column).ToString()))
     End Function
 
+    ' Runs act with the program's web service address pointed at url.
+    Private Shared Sub Service(ByVal url As String, ByVal act As Action)
+        Dim settings As Boomerang.My.MySettings = Boomerang.My.MySettings.Default
+        Dim kept As String = settings.Boomerang_SMS_webservice_Service
+        settings("Boomerang_SMS_webservice_Service") = url
+        Try
+            act()
+        Finally
+            settings("Boomerang_SMS_webservice_Service") = kept
+        End Try
+    End Sub
+
+    Private Shared Sub Sql(ByVal statement As String, ByVal password As String)
+        Using c As New SqlConnection(Boomerang.My.MySettings.Default.constr)
+            c.Open()
+            Dim cmd As New SqlCommand(statement, c)
+            cmd.Parameters.AddWithValue("@p", password)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
     <Test()> _
     Public Sub Sms_SendsNowAndByReminder_ReportsListThem_QuotaFalls()
-        Dim before, after, sent, unsent, both, usage, text As String
+        Dim before, after, sent, unsent, both, unreachable, usage, text As String
         OnOpen(Of ReminderReport)(Sub(r)
                                      Click(r, "mnuActive_Click") : sent = Texts(r.dgReminderReport, "Message")
                                      Click(r, "mnuInActive_Click") : unsent = Texts(r.dgReminderReport, "Message")
                                      Click(r, "mnuBoth_Click") : both = Texts(r.dgReminderReport, "Message")
+                                     Service("http://127.0.0.1:1/service.asmx", Sub() Click(r, "mnuBoth_Click"))
+                                     unreachable = Texts(r.dgReminderReport, "Message")
                                  End Sub)
         OnOpen(Of SMSUsageReport)(Sub(u) usage = u.lblCount.Text & "=" & u.dgSMSReport.Rows.Count & Texts(u.dgSMSReport, "Message"))
         OpenSms("agent", "agent123", Sub(s)
@@ -88,6 +112,7 @@ Public Class SmsTests
         StringAssert.Contains(tag & "now", sent) : StringAssert.DoesNotContain(tag & "later", sent)
         StringAssert.Contains(tag & "later", unsent) : StringAssert.DoesNotContain(tag & "now", unsent)
         StringAssert.Contains(tag & "now", both) : StringAssert.Contains(tag & "later", both)
+        Assert.AreEqual("", unreachable)
         StringAssert.IsMatch("(?s)^Messages: (\d+)=\1.*" & tag & "now.*" & tag & "later", usage)
     End Sub
 
@@ -103,6 +128,28 @@ Public Class SmsTests
     End Sub
 
     <Test()> _
+    Public Sub Sms_AsksTheGatewayBalanceWithItsPasswordEncoded_ShowsAServiceFault()
+        Dim fault As String = "<soap:Envelope xmlns:soap='http://schemas.xmlsoap.org/soap/envelope/'><soap:Body><soap:Fault>" &
+            "<faultcode>soap:Server</faultcode><faultstring>Message store unavailable</faultstring></soap:Fault></soap:Body></soap:Envelope>"
+        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Sql("INSERT INTO maskingsms (userid, username, password, status) VALUES ('spentagent', 'spent', @p, 'Active')", "p&ss word")
+        Using gateway As New WebStub(200, "Your current Balance is 42"), faulting As New WebStub(500, fault)
+            Net.WebRequest.DefaultWebProxy = New Net.WebProxy(gateway.Url, True)
+            Try
+                OpenSms("spentagent", "spent123", Sub(s)
+                                                      s.txtSMSTo.Text = "03001234567"
+                                                      Service(faulting.Url & "service.asmx", Sub() Click(s, "btnSendSMS_Click"))
+                                                  End Sub)
+            Finally
+                Net.WebRequest.DefaultWebProxy = proxy
+                Sql("DELETE FROM maskingsms WHERE password = @p", "p&ss word")
+            End Try
+            Assert.AreEqual("p&ss word", gateway.Queries.Single()("password"))
+        End Using
+        Assert.That(d.Messages, Has.Some.Contains("Message store unavailable"))
+    End Sub
+
+    <Test()> _
     Public Sub Contacts_AddedAndUploadedIntoNewCategory_PromotionListsAndTextsThem()
         Dim cat As String = tag & "Cat", file As String = IO.Path.GetTempPath() & cat & ".txt"
         IO.File.WriteAllLines(file, {"Asma,03001110001", "Bilal,03001110002", ",03001110009", "Chand,03001110003"})
@@ -112,8 +159,8 @@ Public Class SmsTests
         setting.InnerText = "agent"
         Dim listed As String = ""
         OnOpen(Of ClientCategory)(Sub(k)
-                                     For i As Integer = 1 To 2
-                                         k.txtCategory.Text = cat : Click(k, "btnSave_Click")
+                                     For Each name In {cat, cat, cat & "Vip"}
+                                         k.txtCategory.Text = name : Click(k, "btnSave_Click")
                                      Next
                                  End Sub)
         OnOpen(Of Form)(Sub(o) o.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick(), "DialogForm")
@@ -124,6 +171,9 @@ Public Class SmsTests
                                   c.txtClientName.Text = client.Split(","c)(0) : c.txtClientNumber.Text = client.Split(","c)(1)
                                   Click(c, "btnSave_Click")
                               Next
+                              c.ddlClientCategory.SelectedValue = cat & "Vip"
+                              c.txtClientName.Text = "Vaqar" : c.txtClientNumber.Text = "03005550004"
+                              Click(c, "btnSave_Click")
                               c.OpenFileDialog1.FileName = file
                               Click(c, "btnUpload_Click")
                           End Sub)

@@ -24,8 +24,9 @@ Public Class LotusNotesClass
         Dim cate As New Domino.NotesSession
         Dim notesObjMime As NotesMIMEEntity
         Dim Db As NotesDatabase
+        cate.Initialize(pPasswordString)
         Db = New NotesDatabase
-        Db = cate.CurrentDatabase
+        Db = cate.GetDatabase(pServerString, pDatabaseString)
         cate.ConvertMime = False
 
         Dim tmpDoc As NotesDocument
@@ -83,10 +84,11 @@ Public Class LotusNotesClass
             objNotesItem = objNotesDocument.ReplaceItemValue("CopyTo", _
                                                              pCcToString)
 
+            objNotesRichTextItem = objNotesDocument.CreateRichTextItem("Body")
+            objNotesRichTextItem.AppendText(pBodyString & System.Environment.NewLine & System.Environment.NewLine)
+
             'Determine if there is an attachment
             If pAttachFileString.Length > 0 Then
-                objNotesRichTextItem = objNotesDocument.CreateRichTextItem("Body")
-                objNotesRichTextItem.AppendText(pBodyString & System.Environment.NewLine & System.Environment.NewLine)
                 objNotesRichTextItem.EmbedObject(EMBED_TYPE.EMBED_ATTACHMENT, _
                                                  "", _
                                                  pAttachFileString, _
@@ -132,6 +134,8 @@ Public Class LotusNotesClass
                                                              "Memo")
             objNotesItem = objNotesDocument.ReplaceItemValue("Subject", _
                                                              pSubjectString)
+            objNotesRichTextItem = objNotesDocument.CreateRichTextItem("Body")
+            objNotesRichTextItem.AppendText(pBodyString)
             objNotesDocument.Send(False, pSendToString)
 
         Catch ex As Exception
