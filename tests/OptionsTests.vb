@@ -175,7 +175,8 @@ Public Class OptionsTests
             loadUserSettings()
             oXmlUserSettings.GetElementsByTagName("Updates_DownloadFolder").Item(0).InnerText = dir
             ' A download that fails is reported; nothing is installed and the program goes on.
-            GetType(Form1).GetField("MainAppUrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, "http://127.0.0.1:8081/files/Missing.msi")
+            Dim appUrl = GetType(Form1).GetField("MainAppUrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            appUrl.SetValue(f, "http://127.0.0.1:8081/files/Missing.msi")
             d.Answer = Function(text) If(text.StartsWith("New Updates are available!"), DialogResult.Yes, DialogResult.OK)
             Click(f.ToolStrip1, d, "btnUpdate")
             Dialogs.Pump(10000, Function() d.Messages.Count > 1)
@@ -183,7 +184,7 @@ Public Class OptionsTests
             Assert.IsFalse(File.Exists(dir & "/AutoUpdate.bat"))
             Assert.IsTrue(f.Enabled And f.Visible)
             d.Messages.Clear()
-            GetType(Form1).GetField("MainAppUrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, "")
+            appUrl.SetValue(f, "")
             d.OnDialog = Sub(g)
                 shown = g.Name
                 g.Close()
