@@ -52,7 +52,7 @@ Partial Public Class Form1
                 Using fs = New System.IO.FileStream(UpdatesDownloadFolder, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
 
                     Dim read As Integer
-                    Dim bytes(CInt(totalBytes - 1)) As Byte
+                    Dim bytes(65535) As Byte
 
                     'Loop through the stream until nothing more is read
                     While InlineAssignHelper(read, stream.Read(bytes, 0, bytes.Length)) > 0
@@ -61,11 +61,12 @@ Partial Public Class Form1
 
 
                         Dim fProgress As Double = Convert.ToDouble(currentBytes)
-                        Dim fSize As Double = Convert.ToDouble(bytes.Length)
+                        Dim fSize As Double = Convert.ToDouble(totalBytes)
                         Dim percentProgress As Double = fProgress / fSize
                         Dim Progress As Integer = CInt(percentProgress * 100)
 
-                        backgroundWorker1.ReportProgress(Progress)
+                        ' Without a length header the size is -1 and no progress is shown.
+                        If totalBytes > 0 Then backgroundWorker1.ReportProgress(Progress)
                     End While
                     fs.Close()
 

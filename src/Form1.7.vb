@@ -272,16 +272,20 @@ Partial Public Class Form1
                 ObjClient.ShowDialog()
             Case "btnCopy"
                 Dim RichTextbox_Holder As New RichTextBox
+                Dim intTries As Integer = 0
                 Try
-                    Do While RichTextbox_Holder.Text.Trim = ""
+                    ' A page with no text copies nothing: it is tried a few times, then reported.
+                    Do While RichTextbox_Holder.Text.Trim = "" And intTries < 10
+                        intTries += 1
                         Application.DoEvents()
                         Me.WebBrowser1.Document.ExecCommand("SelectAll", False, Nothing)
                         Me.WebBrowser1.Document.ExecCommand("Copy", False, Nothing)
                         RichTextbox_Holder.Paste()
                     Loop
                     Me.WebBrowser1.Document.ExecCommand("Unselect", False, Nothing)
+                    Dim blnCopied As Boolean = RichTextbox_Holder.Text.Trim <> ""
                     RichTextbox_Holder.Dispose()
-                    MessageBox.Show("Itinerary copied to clipboard.", ApplicationName, MessageBoxButtons.OK)
+                    MessageBox.Show(If(blnCopied, "Itinerary copied to clipboard.", "Itinerary NOT copied to clipboard."), ApplicationName, MessageBoxButtons.OK)
                 Catch ex As Runtime.InteropServices.ExternalException
                     MessageBox.Show("Itinerary NOT copied to clipboard.", ApplicationName, MessageBoxButtons.OK)
                     MsgBox(ex.Message)

@@ -64,12 +64,19 @@ Partial Public Class Settings
     ''' </summary>
     Private Function IsExist_AirlineData(ByVal AirlineCode As String, ByVal ClassCode As String) As Boolean
         loadAirClassFile()
-        If oXmlAirClass.SelectNodes("//ITEM[CXR='" & AirlineCode & _
-        "'][CLASS='" & ClassCode & "']").Count > 0 Then
+        If oXmlAirClass.SelectNodes("//ITEM[CXR=" & XPathText(AirlineCode) & _
+        "][CLASS=" & XPathText(ClassCode) & "]").Count > 0 Then
             Return True
         Else
             Return False
         End If
+    End Function
+
+    ''' <summary>
+    ''' A code as an XPath string, so that a quote in it stays part of the code.
+    ''' </summary>
+    Private Function XPathText(ByVal Code As String) As String
+        Return "concat('" & Code.Replace("'", "',""'"",'") & "','')"
     End Function
 
     ''' <summary>
@@ -177,8 +184,8 @@ Partial Public Class Settings
 
         Try
             ' Only the first matching ITEM is removed.
-            Dim recordToRemove As XmlNode = remXMLdoc.SelectSingleNode("//ITEM[CXR='" & ddlAirlineInfo.Text.Trim() & _
-                                 "'][CLASS='" & ddlClassCode.Text.Trim() & "']")
+            Dim recordToRemove As XmlNode = remXMLdoc.SelectSingleNode("//ITEM[CXR=" & XPathText(ddlAirlineInfo.Text.Trim()) & _
+                                 "][CLASS=" & XPathText(ddlClassCode.Text.Trim()) & "]")
 
             If recordToRemove IsNot Nothing Then
                 remXMLdoc.DocumentElement.RemoveChild(recordToRemove)
@@ -244,7 +251,7 @@ Partial Public Class Settings
                     ' order. The COMMISSION of the carrier's other class rows is left as it was.
                     ' If no ITEM matches, the resulting exception is reported by the generic
                     ' Catch.
-                    oXmlAirClass.SelectSingleNode("//ITEM[CXR='" & ddlAirline.Text & "']/COMMISSION").InnerText = txtPSFAmount.Text
+                    oXmlAirClass.SelectSingleNode("//ITEM[CXR=" & XPathText(ddlAirline.Text) & "]/COMMISSION").InnerText = txtPSFAmount.Text
 
                     ' The air class file is written here, before the user settings file. A later
                     ' failure in this method leaves this write in place.

@@ -99,7 +99,7 @@ Partial Public Class Settings
         If Common.loadAirClassFile() Then
             Dim xNodeList As XmlNodeList
 
-            xNodeList = Common.oXmlAirClass.SelectNodes("//ITEM[CXR='" & ddlAirlineInfo.SelectedItem.ToString & "']/CLASS")
+            xNodeList = Common.oXmlAirClass.SelectNodes("//ITEM[CXR=" & XPathText(ddlAirlineInfo.SelectedItem.ToString) & "]/CLASS")
 
             If xNodeList.Count > 0 Then
                 For Each xNode As XmlNode In xNodeList
@@ -121,7 +121,7 @@ Partial Public Class Settings
         ddlClassName.Text = ""
 
         If Common.loadAirClassFile() Then
-            Dim xNodeList As XmlNodeList = Common.oXmlAirClass.SelectNodes("//ITEM[CXR='" & ddlAirlineInfo.SelectedItem.ToString & "'][CLASS='" & ddlClassCode.SelectedItem.ToString & "']/PARENTCLASS")
+            Dim xNodeList As XmlNodeList = Common.oXmlAirClass.SelectNodes("//ITEM[CXR=" & XPathText(ddlAirlineInfo.SelectedItem.ToString) & "][CLASS=" & XPathText(ddlClassCode.SelectedItem.ToString) & "]/PARENTCLASS")
 
             If xNodeList.Count > 0 Then
                 For Each xNode As XmlNode In xNodeList
