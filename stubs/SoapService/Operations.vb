@@ -86,7 +86,7 @@ Module Operations
                                          (r("Country_Code").ToString = "" OrElse Same(r("Country_Code"), country)))
     End Function
 
-    ' Banner file names "<ID>.JPEG" (first column, read by Form1.7.vb); Nothing when no ad.
+    ' Banner file names "<ID>.JPEG" (first column, read by Form1.AdsToolbarAndOptions.vb); Nothing when no ad.
     Function AdNames(rows As DataRow()) As DataSet
         If rows.Length = 0 Then Return Nothing
         Dim t = NewTable("Ads", "Name", "ID:Int32")
