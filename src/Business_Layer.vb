@@ -12,12 +12,7 @@ Imports Microsoft.VisualBasic
 Imports System.Net
 Imports System.Net.Mail
 Imports System.Xml
-Imports Boomerang.Boomerang_Common.CTRiP_Parsing
-Imports Boomerang.Boomerang_Common.Chennai_Parsing
-Imports Boomerang.Boomerang_Common.Bangalore_Parsing
-Imports Boomerang.Boomerang_Common.Kolkata_Parsing
 Imports C1.Win.C1Command
-Imports Boomerang.TerminalEmulation
 Imports Microsoft.Office.Interop.Outlook
 Public Class Business_Layer
     Dim mErrorMessageString As String

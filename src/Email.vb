@@ -1,7 +1,6 @@
 Option Explicit On
 
 Imports C1.Win.C1Command
-Imports Separator = System.IO.Path
 Imports html_to_mht.html_to_mht
 Imports System.Web
 Imports System.Net.Mail

@@ -10,7 +10,6 @@ Imports System.Windows.Forms.WebBrowser
 Imports System.Xml
 Imports C1.Win.C1Input
 Imports Microsoft.Office.Interop
-Imports mshtml
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
 

@@ -1,7 +1,5 @@
 #Region "Imports"
 Imports Microsoft.Office.Interop
-Imports Boomerang.INFO_Package
-Imports Boomerang.[Global]
 Imports Boomerang.Common
 Imports System.Xml
 Imports System.Diagnostics.Process

@@ -1,9 +1,6 @@
 Option Explicit On
 Option Strict On
 
-Imports Boomerang.General
-Imports Boomerang.CLS
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Settings
     Inherits System.Windows.Forms.Form

@@ -1,7 +1,7 @@
 Imports NUnit.Framework
 Imports System.Data.SqlClient
 
-' Jobs 2 to 8: the booking, its passengers and tickets, the fare and print options, the preview.
+' The booking, its passengers and tickets, the fare and print options, the preview.
 <TestFixture()> _
 Public Class BookingTests
     Private f As Form1

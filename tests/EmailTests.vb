@@ -4,7 +4,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports System.Text.RegularExpressions
 
-' Job 9: e-mail of the previewed ticket by SMTP (inline HTML or MHT attachment), Outlook, Lotus Notes,
+' E-mail of the previewed ticket by SMTP (inline HTML or MHT attachment), Outlook, Lotus Notes,
 ' and group e-mail. SMTP mail goes to a small SMTP listener of this fixture (the settings' Port is
 ' pointed at it in memory); Outlook and Lotus Notes write into outbox/ beside the exe.
 <TestFixture()> _

@@ -4,7 +4,7 @@ Imports System.Xml
 Imports Boomerang.Common
 Imports P = Boomerang.My.MyProject
 
-' Jobs 15-22: settings, terms, about, help, auto-update, ads, installer, splash screen.
+' Settings, terms, about, auto-update, ads, installer, splash screen.
 <TestFixture()> _
 Public Class OptionsTests
     Shared ReadOnly DL As String = Application.StartupPath & "/Database_Layer/"

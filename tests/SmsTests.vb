@@ -1,7 +1,7 @@
 Imports NUnit.Framework
 Imports System.Data.SqlClient
 
-' Jobs 10 to 14: SMS login, send, reminder and quota; reminder and usage reports; client
+' SMS login, send, reminder and quota; reminder and usage reports; client
 ' categories and contacts; promotion SMS to a category. Forms open as the program opens them.
 <TestFixture()> _
 Public Class SmsTests

@@ -1,6 +1,6 @@
 ' Stand-in for the HTML engine that Mono's System.Windows.Forms.WebBrowser loads when
 ' MONO_BROWSER_ENGINE=webkit (assembly mono-webkit, type Mono.WebKit.WebBrowser). It keeps the page as
-' an HtmlAgilityPack DOM (Dom.vb) and draws nothing; members no job reaches throw NotSupportedException.
+' an HtmlAgilityPack DOM (Dom.vb) and draws nothing; members the program does not reach throw NotSupportedException.
 Imports Mono.WebBrowser
 Imports Mono.WebBrowser.DOM
 
