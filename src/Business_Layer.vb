@@ -289,8 +289,7 @@ Public Class Business_Layer
 
             'Attachment file append here
             If Attachment_File <> "" Then
-                Dim attach As System.Net.Mail.Attachment = New System.Net.Mail.Attachment(Attachment_File)
-                Email.Attachments.Add(attach)
+                Email.Attachments.Add(New System.Net.Mail.Attachment(Attachment_File))
             Else
                 Dim htmlBodyStr As String = tableHTML
 
@@ -299,7 +298,6 @@ Public Class Business_Layer
                 Dim HTMLBody As AlternateView = AlternateView.CreateAlternateViewFromString(htmlBodyStr, Nothing, Net.Mime.MediaTypeNames.Text.Html)
 
 
-                Dim imgPath1 As String = imgPath
                 ' Create the link resource
                 Dim CompanyLogo As LinkedResource = New LinkedResource(imgPath, Net.Mime.MediaTypeNames.Image.Jpeg)
 
@@ -399,14 +397,12 @@ Public Class Business_Layer
     ''' </summary>
     Public Sub CreateOutlookMailItem(ByVal Attachment As String)
         Try
-            Dim olii As Integer
             Dim olStore As Integer
             Dim oMailItem As MailItem
             Dim oOutlook As Microsoft.Office.Interop.Outlook.Application
             oOutlook = New Microsoft.Office.Interop.Outlook.Application
 
             oMailItem = oOutlook.CreateItem(OlItemType.olMailItem)
-            olii = 1
             olStore = oMailItem.HTMLBody.Length + 1
 
             oMailItem.Subject = emailSubject
@@ -424,8 +420,8 @@ Public Class Business_Layer
         End Try
     End Sub
     Public Function SendMail_using_LotusNotes(ByVal mErrorMessage As String) As Boolean
-        Dim LtusClass As New TelbeTia.LotusNotesClass
-        LtusClass.SendEmailLotusNotes(lotus_Password, lotus_Server, lotus_Database, _
+        Dim lotusNotes As New TelbeTia.LotusNotesClass
+        lotusNotes.SendEmailLotusNotes(lotus_Password, lotus_Server, lotus_Database, _
             emailTo, emailSubject, tableHTML, mErrorMessageString)
 
         ' A non-Nothing mErrorMessageString after the call is treated as failure.
@@ -435,9 +431,9 @@ Public Class Business_Layer
             Exit Function
         End If
         MessageBox.Show("E-mail send to . " & mErrorMessageString, ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.None)
-        If Not LtusClass Is Nothing Then
-            LtusClass.Dispose()
-            LtusClass = Nothing
+        If Not lotusNotes Is Nothing Then
+            lotusNotes.Dispose()
+            lotusNotes = Nothing
 
         End If
         SendMail_using_LotusNotes = True
@@ -449,8 +445,8 @@ Public Class Business_Layer
     Public Function SendMail_using_LotusNotes(ByVal mErrorMessage As String, ByVal Attachment_File As String) As Boolean
 
 
-        Dim LtusClass As New TelbeTia.LotusNotesClass
-        LtusClass.SendEmailLotusNotes(lotus_Password, lotus_Server, lotus_Database, _
+        Dim lotusNotes As New TelbeTia.LotusNotesClass
+        lotusNotes.SendEmailLotusNotes(lotus_Password, lotus_Server, lotus_Database, _
             emailTo, emailCC, emailSubject, _
             "Best Regards. ", Attachment_File, mErrorMessageString)
 
@@ -460,9 +456,9 @@ Public Class Business_Layer
             Exit Function
         End If
         MessageBox.Show("E-mail send to . " & mErrorMessageString, ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.None)
-        If Not LtusClass Is Nothing Then
-            LtusClass.Dispose()
-            LtusClass = Nothing
+        If Not lotusNotes Is Nothing Then
+            lotusNotes.Dispose()
+            lotusNotes = Nothing
 
         End If
         SendMail_using_LotusNotes = True
@@ -471,11 +467,8 @@ Public Class Business_Layer
     ''' Returns the TripleDES output as hex text. Decrypt takes that same hex form.
     ''' </summary>
     Public Function Encrypt(ByVal str_to_encrypt As String) As String
-        Dim Encrypted_String As String = ""
         Dim TripleDes As New TripleDES
-        Dim mByteArray As Byte()
-        mByteArray = TripleDes.Encrypt(str_to_encrypt)
-        Return TripleDes.ToHex(mByteArray)
+        Return TripleDes.ToHex(TripleDes.Encrypt(str_to_encrypt))
     End Function
 
     Public Function Decrypt(ByVal str_to_decrypt As String) As String

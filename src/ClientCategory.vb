@@ -37,13 +37,13 @@ Public Class ClientCategory
             Try
                 con.Open()
                 Dim sql As String = "SELECT * FROM clientcategory WHERE clientcategoryname = @clientcategoryname AND insertby = @insertby"
-                Dim dt As New DataSet
+                Dim ds As New DataSet
                 Dim da As New SqlClient.SqlDataAdapter(sql, con)
                 da.SelectCommand.Parameters.AddWithValue("@clientcategoryname", txtCategory.Text.Trim)
                 da.SelectCommand.Parameters.AddWithValue("@insertby", luserID.ToString)
-                da.Fill(dt)
+                da.Fill(ds)
                 con.Close()
-                If dt.Tables(0).Rows.Count > 0 Then
+                If ds.Tables(0).Rows.Count > 0 Then
                     MessageBox.Show("Record Already Exist", "Boomerang", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 Else

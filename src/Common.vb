@@ -153,21 +153,19 @@ Public Class Common
     ''' </summary>
     Public Shared Function getFormattedDate(ByVal dt As String) As String
         Try
-            Dim formattedDate_str As New Date(dt.Substring(0, 4), dt.Substring(4, 2), dt.Substring(6))
-            Return formattedDate_str.ToString("D")
+            Dim parsedDate As New Date(dt.Substring(0, 4), dt.Substring(4, 2), dt.Substring(6))
+            Return parsedDate.ToString("D")
         Catch ex As Exception
-            Dim str As String = dt.Substring(6) & "-" & dt.Substring(4, 2) & "-" & dt.Substring(0, 4)
-            Return str.ToString()
+            Return dt.Substring(6) & "-" & dt.Substring(4, 2) & "-" & dt.Substring(0, 4)
         End Try
     End Function
     Public Shared Function getFormattedDate(ByVal dt As String, ByVal ShortDate As Boolean) As String
         Try
-            Dim formattedDate_str As New Date(dt.Substring(0, 4), dt.Substring(4, 2), dt.Substring(6))
+            Dim parsedDate As New Date(dt.Substring(0, 4), dt.Substring(4, 2), dt.Substring(6))
             ' Formats as short day name, month name, day and year.
-            Return formattedDate_str.ToString("ddd, MMM d, yyyy")
+            Return parsedDate.ToString("ddd, MMM d, yyyy")
         Catch ex As Exception
-            Dim str As String = dt.Substring(6) & "-" & dt.Substring(4, 2) & "-" & dt.Substring(0, 4)
-            Return str.ToString()
+            Return dt.Substring(6) & "-" & dt.Substring(4, 2) & "-" & dt.Substring(0, 4)
         End Try
     End Function
     Public Shared Sub set_Properties()

@@ -39,7 +39,7 @@ Public Class Email
         If loadUserSettings() Then
             ' A Default of 2 forces the attachment on and locks the checkbox, so Lotus Notes sends
             ' always carry the .mht file.
-            If CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = 2 Then
+            If CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = EmailOptions.LotusNotes Then
                 chkAttachment.Checked = True
                 chkAttachment.Enabled = False
             Else
@@ -54,20 +54,20 @@ Public Class Email
         ' The grid is filled only when the caller has made btnGroupEmail visible. The designer
         ' hides it by default.
         If btnGroupEmail.Visible Then
-            Dim name As String
+            Dim paxType As String
             Dim s As Integer
             Dim d As Integer
             Dim row_index As Integer
 
             btnGroupEmail.Enabled = True
             ' Only passengers of the same type as the selected one (ADT, CHD or INF) are listed.
-            name = Pax_NameType(Form1.ddlPsgrName.SelectedIndex)
-            grpGroupPax.Text = "Group: " & name & " Passengers"
+            paxType = Pax_NameType(Form1.ddlPsgrName.SelectedIndex)
+            grpGroupPax.Text = "Group: " & paxType & " Passengers"
             s = 1
             ' Index 0 of ddlPsgrName is skipped. d is used as the passenger number (AbsNameNum)
             ' for the type lookup and the ticket lookup, and s numbers the listed rows from 1.
             For d = 1 To Form1.ddlPsgrName.Items.Count - 1
-                If name = Pax_NameType(d) Then
+                If paxType = Pax_NameType(d) Then
                     row_index = dgPaxName.Rows.Add(New DataGridViewRow())
                     Dim textCell As New DataGridViewTextBoxCell
                     textCell.Value = s
@@ -150,7 +150,7 @@ Public Class Email
 
                 ' A Default setting of 0 goes through CreateMailItem and SendMail, 1 goes through
                 ' Outlook, and any other value goes through Lotus Notes.
-                If CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = 0 Then
+                If CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = EmailOptions.SMTP Then
 
                     obj.CreateMailItem(oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText, mhtfile)
 
@@ -158,7 +158,7 @@ Public Class Email
 
                     tableHTML.All(0).GetElementsByTagName("img")(0).SetAttribute("src", oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText)
 
-                ElseIf CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = 1 Then
+                ElseIf CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = EmailOptions.Outlook Then
 
                     ' Outlook gets the image file path instead of the content id, so the HTML
                     ' captured earlier is replaced here.
@@ -206,7 +206,7 @@ Public Class Email
 
         If loadUserSettings() Then
             ' Group email is refused when Outlook (1) is configured.
-            If CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = 1 Then
+            If CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = EmailOptions.Outlook Then
                 MessageBox.Show("Group Email doesn't work with MS-Outlook defined email." & vbNewLine & "Goto Configuration --> Email Settings to change your current email settings.", ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
@@ -236,7 +236,7 @@ Public Class Email
 
                 obj.emailSubject = tableHTML.All.Item("pax").InnerText & " - " & tableHTML.All.Item("tkt").InnerText
 
-                If CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = 0 Then
+                If CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = EmailOptions.SMTP Then
 
                     obj.tableHTML = tableHTML.All(0).OuterHtml
                     obj.CreateMailItem(oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText, mhtfile)
@@ -246,7 +246,7 @@ Public Class Email
 
                     tableHTML.All(0).GetElementsByTagName("img")(0).SetAttribute("src", oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText)
 
-                ElseIf CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = 2 Then
+                ElseIf CDbl(oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText) = EmailOptions.LotusNotes Then
 
                     obj.lotus_Database = oXmlUserSettings.GetElementsByTagName("Lotus_Database").Item(0).InnerText
                     obj.lotus_Password = obj.Decrypt(oXmlUserSettings.GetElementsByTagName("Lotus_Password").Item(0).InnerText)
@@ -371,16 +371,16 @@ Public Class Email
     ''' </summary>
     Private Function Pax_NameType(ByVal paxIndex As Integer) As String
         Pax_NameType = "ADT"
-        Dim adt As Match
-        Dim child As Match
+        Dim childMatch As Match
+        Dim infantMatch As Match
 
         ' Only the first NameRmkInfo for this AbsNameNum is examined.
         If Form1.objXmlPNR.SelectNodes("//NameRmkInfo[AbsNameNum=" & paxIndex & "]").Count > 0 Then
-            adt = Regex.Match(Form1.objXmlPNR.SelectSingleNode("//NameRmkInfo[AbsNameNum=" & paxIndex & "]/NameRmk").InnerText, "P-C[0-9][0-9]")
-            child = Regex.Match(Form1.objXmlPNR.SelectSingleNode("//NameRmkInfo[AbsNameNum=" & paxIndex & "]/NameRmk").InnerText, "[0-9][0-9][A-Z][A-Z][A-Z][0-9][0-9]")
+            childMatch = Regex.Match(Form1.objXmlPNR.SelectSingleNode("//NameRmkInfo[AbsNameNum=" & paxIndex & "]/NameRmk").InnerText, "P-C[0-9][0-9]")
+            infantMatch = Regex.Match(Form1.objXmlPNR.SelectSingleNode("//NameRmkInfo[AbsNameNum=" & paxIndex & "]/NameRmk").InnerText, "[0-9][0-9][A-Z][A-Z][A-Z][0-9][0-9]")
 
-            If adt.Success Then Pax_NameType = "CHD"
-            If child.Success Then Pax_NameType = "INF"
+            If childMatch.Success Then Pax_NameType = "CHD"
+            If infantMatch.Success Then Pax_NameType = "INF"
         End If
 
     End Function

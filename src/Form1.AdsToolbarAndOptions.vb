@@ -214,7 +214,7 @@ Partial Public Class Form1
             Case "btnEmail"
                 Dim Email As New Email
                 If loadUserSettings() Then
-                    If oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText = 1 Then
+                    If oXmlUserSettings.GetElementsByTagName("EmailSettings").Item(0).Attributes("Default").InnerText = EmailOptions.Outlook Then
                         Email.tableHTML = WebBrowser1.Document
                     Else
                         Email.tableHTML = WebBrowser1.Document

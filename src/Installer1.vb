@@ -35,13 +35,13 @@ Imports System.Xml
     Public Overrides Sub Install(ByVal stateSaver As System.Collections.IDictionary)
         MyBase.Install(stateSaver)
         Dim blnFound As Boolean
-        'Now check if already entry has been updated in ViewpoitnToolbar Builder
+        'Now check if already entry has been updated in the Viewpoint toolbar
 
         Dim oXmlTr As New System.Xml.XmlTextReader("C:\fp\swdir\vptoolbar.XML")
         oXmlTr.WhitespaceHandling = System.Xml.WhitespaceHandling.None
 
         oXmlTr.Read()
-        Dim sAction As String = oXmlTr.Read()
+        oXmlTr.Read()
 
         ' Walks the Button elements until the Boomerang one is found; each must begin with
         ' Picture and hold a ToolTip, or ReadElementString throws.
@@ -51,10 +51,9 @@ Imports System.Xml
                 Exit While
             End If
             oXmlTr.Read()
-            Dim sPicture = oXmlTr.ReadElementString("Picture")
+            oXmlTr.ReadElementString("Picture")
             If oXmlTr.LocalName <> "ToolTip" Then oXmlTr.ReadToNextSibling("ToolTip")
             Dim sToolTip = oXmlTr.ReadElementString("ToolTip")
-            sAction = " Picture: " & sPicture & " ToolTip: " & sToolTip
             If sToolTip = "Boomerang" Then
                 blnFound = True
                 Exit While
@@ -69,39 +68,35 @@ Imports System.Xml
         If Not blnFound Then
             Dim oXD As XmlDocument = New XmlDocument()
             oXD.Load("C:\fp\swdir\vptoolbar.XML")
-            Dim head As XmlNode
-            Dim root, root_Picture, root_transparent, root_actiontype, root_Action, root_Argument, root_tooltip As XmlNode
+            Dim newButton, buttonPicture, buttonTransparent, buttonActionType, buttonAction, buttonArgument, buttonToolTip As XmlNode
 
-            head = oXD.SelectSingleNode("Buttons")
+            newButton = oXD.CreateElement("Button")
+            buttonPicture = oXD.CreateElement("Picture")
+            buttonTransparent = oXD.CreateElement("Transparent")
+            buttonTransparent.InnerText = "Y"
+            buttonActionType = oXD.CreateElement("ActionType")
+            buttonActionType.InnerText = "E"
+            buttonAction = oXD.CreateElement("Action")
+            buttonArgument = oXD.CreateElement("Argument")
+            buttonToolTip = oXD.CreateElement("ToolTip")
 
-            root = oXD.CreateElement("Button")
-            root_Picture = oXD.CreateElement("Picture")
-            root_transparent = oXD.CreateElement("Transparent")
-            root_transparent.InnerText = "Y"
-            root_actiontype = oXD.CreateElement("ActionType")
-            root_actiontype.InnerText = "E"
-            root_Action = oXD.CreateElement("Action")
-            root_Argument = oXD.CreateElement("Argument")
-            root_tooltip = oXD.CreateElement("ToolTip")
+            buttonPicture.AppendChild(oXD.CreateCDataSection("C:\fp\swdir\Boomerang\images\Boomerang.bmp"))
 
-            root_Picture.AppendChild(oXD.CreateCDataSection("C:\fp\swdir\Boomerang\images\Boomerang.bmp"))
-
-            root.AppendChild(root_Picture)
-            root.AppendChild(root_transparent)
-            root.AppendChild(root_actiontype)
+            newButton.AppendChild(buttonPicture)
+            newButton.AppendChild(buttonTransparent)
+            newButton.AppendChild(buttonActionType)
             ' Uninstall finds this button by this exact text with a case-sensitive match, so both
             ' literals must stay identical.
-            root_Action.AppendChild(oXD.CreateCDataSection("c:\fp\swdir\Boomerang\boomerang.exe"))
-            root.AppendChild(root_Action)
-            root_Argument.AppendChild(oXD.CreateCDataSection(""))
-            root.AppendChild(root_Argument)
-            root_tooltip.AppendChild(oXD.CreateCDataSection("Boomerang"))
-            root.AppendChild(root_tooltip)
+            buttonAction.AppendChild(oXD.CreateCDataSection("c:\fp\swdir\Boomerang\boomerang.exe"))
+            newButton.AppendChild(buttonAction)
+            buttonArgument.AppendChild(oXD.CreateCDataSection(""))
+            newButton.AppendChild(buttonArgument)
+            buttonToolTip.AppendChild(oXD.CreateCDataSection("Boomerang"))
+            newButton.AppendChild(buttonToolTip)
 
             ' The button goes under the root's last child, so Buttons must be the last element of
             ' the root.
-            oXD.DocumentElement.LastChild.AppendChild(root)
-            oXD.ToString()
+            oXD.DocumentElement.LastChild.AppendChild(newButton)
             oXD.Save("C:\fp\swdir\vptoolbar.XML")
 
         End If
@@ -114,16 +109,16 @@ Imports System.Xml
         MyBase.Uninstall(stateSaver)
         Dim strACT As String
 
-        Dim domPNR As XmlDocument = New XmlDocument
-        domPNR.Load("C:\fp\swdir\vptoolbar.XML")
-        Dim x As XmlNodeList = domPNR.SelectNodes("/ViewpointToolbar/Buttons/Button")
+        Dim toolbarDoc As XmlDocument = New XmlDocument
+        toolbarDoc.Load("C:\fp\swdir\vptoolbar.XML")
+        Dim x As XmlNodeList = toolbarDoc.SelectNodes("/ViewpointToolbar/Buttons/Button")
 
         For Each itemNode As XmlNode In x.Cast(Of XmlNode)().ToList()
             strACT = itemNode.SelectSingleNode("Action").InnerText
             If strACT = "c:\fp\swdir\Boomerang\boomerang.exe" Then
                 itemNode.ParentNode.RemoveChild(itemNode)
                 ' The file is saved after each removal.
-                domPNR.Save("C:\fp\swdir\vptoolbar.XML")
+                toolbarDoc.Save("C:\fp\swdir\vptoolbar.XML")
             End If
         Next itemNode
 

@@ -131,7 +131,7 @@ Public Class PromotionSMS
     Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
         Dim webs As New SMS_webservice.Service
         webs.Url = My.Settings.Boomerang_SMS_webservice_Service
-        Dim aaa As String = ""
+        Dim strRetValue As String = ""
         Dim count As Integer = 0
         Dim dTable As New DataTable
         'getting total quota from server
@@ -149,8 +149,8 @@ Public Class PromotionSMS
                     MsgBox("You have used all your messages!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Boomerang")
                     Exit Sub
                 End If
-                aaa = webs.SaveMessage(userID, password, txtSmsTo.Text, txtMsg.Text, "BOOM", True, DateTime.Now)
-                MsgBox(aaa)
+                strRetValue = webs.SaveMessage(userID, password, txtSmsTo.Text, txtMsg.Text, "BOOM", True, DateTime.Now)
+                MsgBox(strRetValue)
                 txtSmsTo.Text = ""
             ElseIf rbSendToList.Checked = True And txtMsg.Text <> "" Then
                 For i As Integer = 0 To DataGridView1.Rows.Count - 1
@@ -161,7 +161,7 @@ Public Class PromotionSMS
                             MsgBox("SMS not sent to " + DataGridView1(2, i).Value + " and below selected numbers in list" & vbCrLf & "You have used all your messages!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Boomerang")
                             Exit Sub
                         End If
-                        aaa = webs.SaveMessage(userID, password, DataGridView1(2, i).Value, txtMsg.Text, "BOOM", True, DateTime.Now)
+                        strRetValue = webs.SaveMessage(userID, password, DataGridView1(2, i).Value, txtMsg.Text, "BOOM", True, DateTime.Now)
                         ' The quota is counted down locally, so later rows are checked against the
                         ' remaining count without calling getQuota again.
                         quota = quota - 1
@@ -175,7 +175,7 @@ Public Class PromotionSMS
                     Exit Sub
                 Else
                     ' Only the reply to the last SaveMessage call is shown.
-                    MsgBox(aaa, MsgBoxStyle.Information, Common.ApplicationName)
+                    MsgBox(strRetValue, MsgBoxStyle.Information, Common.ApplicationName)
 
                 End If
             End If

@@ -257,22 +257,22 @@ Public Class SMS
                 Arrival = Segments_Datatable.Rows(i).Item("arr")
                 SegStatus = Segments_Datatable.Rows(i).Item("status")
             End If
-            Dim airlinePnr1 As String = Form1.getAirlinePNR(Airline)
+            Dim airlinePnr As String = Form1.getAirlinePNR(Airline)
 
             matchFound = False
             For index As Integer = 0 To i
-                If Airline_PNR(index) = Airline & "-" & airlinePnr1 Then
+                If Airline_PNR(index) = Airline & "-" & airlinePnr Then
                     matchFound = True
                     Exit For
                 End If
             Next
             If Not matchFound Then
-                Airline_PNR(i) = Airline & "-" & airlinePnr1
+                Airline_PNR(i) = Airline & "-" & airlinePnr
             End If
 
-            Dim segStatus1 = Split(SegStatus, " - ")
+            Dim statusParts = Split(SegStatus, " - ")
             strSMS = strSMS & (CDate(DepDate).ToString("ddMMM") & " @" & DepTime & _
-                   "/ " & Airline & "-" & Flight & " / " & Departure & "-" & Arrival & " / " & segStatus1(1) & vbCrLf)
+                   "/ " & Airline & "-" & Flight & " / " & Departure & "-" & Arrival & " / " & statusParts(1) & vbCrLf)
 
         Next i
 
@@ -517,10 +517,10 @@ Public Class SMS
 
     Private Sub Fill_Countries()
         loadCountriesFile()
-        Dim settingsDs As New DataSet
-        settingsDs.ReadXml(AppDomain.CurrentDomain.BaseDirectory & My.Settings.CountriesFile)
-        settingsDs.Tables("Country").DefaultView.Sort = "Name"
-        ddlCountry.DataSource = settingsDs.Tables("Country")
+        Dim countriesDs As New DataSet
+        countriesDs.ReadXml(AppDomain.CurrentDomain.BaseDirectory & My.Settings.CountriesFile)
+        countriesDs.Tables("Country").DefaultView.Sort = "Name"
+        ddlCountry.DataSource = countriesDs.Tables("Country")
         ddlCountry.ValueMember = "DialingCode"
         ddlCountry.DisplayMember = "Name"
     End Sub

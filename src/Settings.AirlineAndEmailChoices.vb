@@ -62,11 +62,11 @@ Partial Public Class Settings
 
     Private Sub btnSetAppUpdatePath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetAppUpdatePath.Click
 
-        Dim path As New FolderBrowserDialog
+        Dim folderDialog As New FolderBrowserDialog
 
-        ' A cancelled dialog keeps the earlier path.
-        If path.ShowDialog() = DialogResult.OK Then
-            txtDownloadLocation.Text = path.SelectedPath
+        ' A cancelled dialog keeps the earlier folderDialog.
+        If folderDialog.ShowDialog() = DialogResult.OK Then
+            txtDownloadLocation.Text = folderDialog.SelectedPath
         End If
 
     End Sub

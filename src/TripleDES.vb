@@ -19,14 +19,14 @@ Public Class TripleDES
             Dim memStreamToReceiveData As New MemoryStream
 
             'This is where the data gets encrypted.
-            Dim encrytedStream As New CryptoStream( _
+            Dim encryptedStream As New CryptoStream( _
                 memStreamToReceiveData, _
                 encryptor, _
                 CryptoStreamMode.Write)
 
-            encrytedStream.Write(bytesIn, 0, bytesIn.Length)
+            encryptedStream.Write(bytesIn, 0, bytesIn.Length)
 
-            encrytedStream.FlushFinalBlock()
+            encryptedStream.FlushFinalBlock()
 
             'Sets the position of the stream to zero.
             memStreamToReceiveData.Position = 0
@@ -37,7 +37,7 @@ Public Class TripleDES
             'Read all the encrypted information from the stream.
             memStreamToReceiveData.Read(bytesBackToCaller, 0, memStreamToReceiveData.Length())
 
-            encrytedStream.Close()
+            encryptedStream.Close()
 
             Encrypt = bytesBackToCaller
 
@@ -54,7 +54,6 @@ Public Class TripleDES
         Try
 
             Dim enc As UTF8Encoding = New UTF8Encoding
-            Dim plainText As String
 
             'Creates the TripleDES provider.
             Dim desProvider As New TripleDESCryptoServiceProvider
@@ -85,10 +84,7 @@ Public Class TripleDES
             'End Decryption process.
             DecryptedStream.Close()
 
-            enc = New UTF8Encoding
-            plainText = enc.GetString(bytesBackToCaller)
-
-            Decrypt = plainText
+            Decrypt = enc.GetString(bytesBackToCaller)
 
 
         Catch ex As System.Security.Cryptography.CryptographicException

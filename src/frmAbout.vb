@@ -19,12 +19,12 @@ Public Class frmAbout
     End Sub
     Private Sub lblLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblLink.LinkClicked
         lblLink.Links(lblLink.Links.IndexOf(e.Link)).Visited = True
-        Dim AddClick As String = CType(e.Link.LinkData, String)
+        Dim linkData As String = CType(e.Link.LinkData, String)
 
-        If AddClick IsNot Nothing AndAlso AddClick.StartsWith("www") Then
-            Diagnostics.Process.Start(AddClick)
+        If linkData IsNot Nothing AndAlso linkData.StartsWith("www") Then
+            Diagnostics.Process.Start(linkData)
         Else
-            MessageBox.Show("Item clicked: " & AddClick)
+            MessageBox.Show("Item clicked: " & linkData)
         End If
     End Sub
 

@@ -21,13 +21,12 @@ Public Class LotusNotesClass
                     ByRef pErrorMessageString As String)
 
         'Initialize a Notes Session object
-        Dim cate As New Domino.NotesSession
+        Dim notesSession As New Domino.NotesSession
         Dim notesObjMime As NotesMIMEEntity
         Dim Db As NotesDatabase
-        cate.Initialize(pPasswordString)
-        Db = New NotesDatabase
-        Db = cate.GetDatabase(pServerString, pDatabaseString)
-        cate.ConvertMime = False
+        notesSession.Initialize(pPasswordString)
+        Db = notesSession.GetDatabase(pServerString, pDatabaseString)
+        notesSession.ConvertMime = False
 
         Dim tmpDoc As NotesDocument
         tmpDoc = Db.CreateDocument
@@ -40,7 +39,7 @@ Public Class LotusNotesClass
             .Form = "Memo"
         End With
 
-        tmpStream = cate.CreateStream()
+        tmpStream = notesSession.CreateStream()
         notesObjMime = tmpDoc.CreateMIMEEntity("Body")
         tmpStream.WriteText(pBodyString, EOL_TYPE.EOL_NONE)
         notesObjMime.SetContentFromText(tmpStream, "text/html;charset=iso-8859-1", MIME_ENCODING.ENC_IDENTITY_8BIT)
@@ -48,7 +47,7 @@ Public Class LotusNotesClass
         tmpDoc = Nothing
         notesObjMime = Nothing
         tmpStream = Nothing
-        cate.ConvertMime = True
+        notesSession.ConvertMime = True
 
     End Sub
 
