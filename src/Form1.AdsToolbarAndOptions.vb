@@ -17,12 +17,12 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub Get_Ad_for_Application(ByVal AppID As String, ByVal curr_date As DateTime, ByVal City_Code As String, ByVal Country_Code As String)
-        Dim SMS As New SMS_webservice.Service
+        Dim SMS_ws As New SMS_webservice.Service
         On Error Resume Next
-        SMS.Url = My.Settings.Boomerang_SMS_webservice_Service
-        dsAppAd = SMS.Return_Application_Active_Ad_Names(AppID, curr_date, City_Code, Country_Code)
+        SMS_ws.Url = My.Settings.Boomerang_SMS_webservice_Service
+        dsAppAd = SMS_ws.Return_Application_Active_Ad_Names(AppID, curr_date, City_Code, Country_Code)
         If dsAppAd Is Nothing Then
-            dsAppAd = SMS.Return_Application_Default_Ad(AppID)
+            dsAppAd = SMS_ws.Return_Application_Default_Ad(AppID)
         End If
         If dsAppAd IsNot Nothing AndAlso dsAppAd.Tables.Count > 0 Then
             If Not Directory.Exists(Application.StartupPath & "\Ads\") Then
@@ -48,7 +48,7 @@ Partial Public Class Form1
     Private Sub Download_Ad(ByVal dtImageName As DataTable, ByVal AppID As String)
         Dim ImageName As String
         Dim objAdXML As XmlDocument
-        Dim SMS As New SMS_webservice.Service
+        Dim SMS_ws As New SMS_webservice.Service
         If Not File.Exists(Application.StartupPath & "\Ads.xml") Then
             Dim XWSettings As XmlWriterSettings = New XmlWriterSettings
             XWSettings.Indent = True
@@ -66,7 +66,7 @@ Partial Public Class Form1
         For i As Integer = 0 To dtImageName.Rows.Count - 1
             Dim Subitems() = dtImageName.Rows(i).Item(0).ToString.Split(".")
             AdID = CInt(Subitems(0))
-            Dim dsAd As DataSet = SMS.Return_Application_Ad_By_ID(AppID, AdID)
+            Dim dsAd As DataSet = SMS_ws.Return_Application_Ad_By_ID(AppID, AdID)
             Dim ImageByte() As Byte = dsAd.Tables(0).Rows(0)("Banner")
             ImageName = dsAd.Tables(0).Rows(0)("ID").ToString & ".JPEG"
             Dim oFS As FileStream = New FileStream(Application.StartupPath & "\Ads\" & ImageName, FileMode.CreateNew, FileAccess.Write)
@@ -74,7 +74,6 @@ Partial Public Class Form1
             oFS.Flush()
             oFS.Close()
             Dim ImageData As String
-            ImageName = ImageName
             Dim ImageROOT As XmlElement
             Dim ItemInfo, Name, Url, Duration As XmlElement
             ImageROOT = objAdXML.DocumentElement
@@ -114,7 +113,7 @@ Partial Public Class Form1
                 If pcbAd_Banner.Tag = "" Then pcbAd_Banner.Tag = ""
                 Duration = 10
             End Try
-            Thread.Sleep((Duration * 1000))
+            Thread.Sleep(Duration * 1000)
             If i = ArrFilePaths.Length - 1 Then
                 i = -1
             Else
@@ -130,10 +129,10 @@ Partial Public Class Form1
     End Function
     Private Function Get_Ad_for_Tkt_Print(ByVal AppID As String, ByVal curr_date As DateTime, ByVal PCC As String) As DataSet
         Dim dsPrintAd As New DataSet
-        Dim SMS As New SMS_webservice.Service
+        Dim SMS_ws As New SMS_webservice.Service
         On Error Resume Next
-        SMS.Url = My.Settings.Boomerang_SMS_webservice_Service
-        dsPrintAd = SMS.Return_Print_Ad(AppID, curr_date, PCC)
+        SMS_ws.Url = My.Settings.Boomerang_SMS_webservice_Service
+        dsPrintAd = SMS_ws.Return_Print_Ad(AppID, curr_date, PCC)
         If IsNothing(dsPrintAd) Then
             Return Nothing
         End If
@@ -146,11 +145,11 @@ Partial Public Class Form1
     End Function
     Private Sub Check_FileVer(ByVal ApplicationID As String, ByVal Curr_Ver As String, ByVal FileName As String)
         Try
-            Dim SMS As New SMS_webservice.Service
-            SMS.Url = My.Settings.Boomerang_SMS_webservice_Service
-            Dim dsFilever As New DataSet
-            FileName = GetAbsolute_FName(FileName)
-            dsFilever = SMS.Check_File_Version(ApplicationID, FileName)
+            Dim SMS_ws As New SMS_webservice.Service
+            SMS_ws.Url = My.Settings.Boomerang_SMS_webservice_Service
+            Dim dsFilever As DataSet
+            FileName = GetFileName_Only(FileName)
+            dsFilever = SMS_ws.Check_File_Version(ApplicationID, FileName)
             If dsFilever IsNot Nothing Then
                 If New Version(dsFilever.Tables(0).Rows(0)("AppVersion")) > New Version(Curr_Ver) Then
                     Download_File(dsFilever.Tables(0).Rows(0)("URL"))
@@ -161,13 +160,12 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Function GetAbsolute_FName(ByVal FileName_with_Path As String) As String
+    Private Function GetFileName_Only(ByVal FileName_with_Path As String) As String
         If Not FileName_with_Path.Contains("\") And Not FileName_with_Path.Contains("/") Then
             Return FileName_with_Path
         Else
             Dim parts As String() = FileName_with_Path.Split(New String() {"\", "/"}, StringSplitOptions.RemoveEmptyEntries)
-            Dim filename As String = parts(parts.Length() - 1)
-            Return filename
+            Return parts(parts.Length() - 1)
         End If
 
     End Function
@@ -295,10 +293,8 @@ Partial Public Class Form1
     End Sub
     Private Function getForm_LoadHTML() As String
         Dim galImagePath As String
-        Dim LoadHTML As String
         galImagePath = My.Settings.galImagePath
-        LoadHTML = "<html><head><style type='text/css'>body {background: url('" & galImagePath & "') no-repeat 50% 50%;}</style></head><body></body></html>"
-        Return LoadHTML
+        Return "<html><head><style type='text/css'>body {background: url('" & galImagePath & "') no-repeat 50% 50%;}</style></head><body></body></html>"
     End Function
     Private Sub btnRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         Form1_Load(Nothing, Nothing)
@@ -397,19 +393,17 @@ Partial Public Class Form1
     End Sub
 
     Private Function GetTerminalnJourney_Info(ByVal SegmentNo As Integer) As DataTable
-        Dim Terminals_Xml As XmlDocument = New XmlDocument
-        Dim FP_Command As String
+        Dim Terminals_Xml As XmlDocument
         Dim Segment_dt As DataTable
         Dim dr As DataRow
-        FP_Command = "TTB" & SegmentNo
-        Terminals_Xml = Send_FP_Command(FP_Command)
+        Terminals_Xml = Send_FP_Command("TTB" & SegmentNo)
         Segment_dt = New DataTable
-        Segment_dt.Columns.Add("DepTerminal", System.Type.GetType("System.String"))
-        Segment_dt.Columns.Add("DepTerminalNo", System.Type.GetType("System.String"))
-        Segment_dt.Columns.Add("ArrTerminal", System.Type.GetType("System.String"))
-        Segment_dt.Columns.Add("ArrTerminalNo", System.Type.GetType("System.String"))
-        Segment_dt.Columns.Add("FlyTime", System.Type.GetType("System.String"))
-        Segment_dt.Columns.Add("AircraftInfo", System.Type.GetType("System.String"))
+        Segment_dt.Columns.Add("DepTerminal", GetType(String))
+        Segment_dt.Columns.Add("DepTerminalNo", GetType(String))
+        Segment_dt.Columns.Add("ArrTerminal", GetType(String))
+        Segment_dt.Columns.Add("ArrTerminalNo", GetType(String))
+        Segment_dt.Columns.Add("FlyTime", GetType(String))
+        Segment_dt.Columns.Add("AircraftInfo", GetType(String))
         dr = Segment_dt.NewRow
         If Terminals_Xml.ChildNodes.Count > 0 Then
             If Terminals_Xml.GetElementsByTagName("RESPONSE").Item(0).ChildNodes.Count > 2 Then
@@ -424,12 +418,12 @@ Partial Public Class Form1
                             dr("FlyTime") = Terminals_Xml.GetElementsByTagName("LINE").Item(i).InnerText.Substring(33, 5).Trim
                         End If
                     Next
-                    Dim attNum As String
-                    attNum = Terminals.Substring(Terminals.Length - 8, 5).Trim
-                    If attNum <> "" Then
-                        attNum = Send_FP_Command(".ED " & attNum).GetElementsByTagName("LINE").Item(0).InnerText
+                    Dim aircraftInfo As String
+                    aircraftInfo = Terminals.Substring(Terminals.Length - 8, 5).Trim
+                    If aircraftInfo <> "" Then
+                        aircraftInfo = Send_FP_Command(".ED " & aircraftInfo).GetElementsByTagName("LINE").Item(0).InnerText
                     End If
-                    dr("AircraftInfo") = attNum
+                    dr("AircraftInfo") = aircraftInfo
 
                 End If
             Else
@@ -459,7 +453,7 @@ Partial Public Class Form1
         Else
             txtCurrency.Enabled = True
             txtExchangeRate.Enabled = True
-            Multiply_by_ExchangeRate((IIf(txtExchangeRate.Text = "", 1, txtExchangeRate.Text)))
+            Multiply_by_ExchangeRate(IIf(txtExchangeRate.Text = "", 1, txtExchangeRate.Text))
             txtExchangeRate.Text = 1
         End If
     End Sub
@@ -504,7 +498,7 @@ Partial Public Class Form1
     Private Sub Download_File(ByVal URL As String, Optional ByVal IsApp As Boolean = False)
         Try
             Dim WCFile As New System.Net.WebClient
-            Dim FileName As String = GetAbsolute_FName(URL)
+            Dim FileName As String = GetFileName_Only(URL)
             Dim DownloadPath As String = oXmlUserSettings.GetElementsByTagName("Updates_DownloadFolder").Item(0).InnerText
             If IsApp Then
                 If String.IsNullOrEmpty(DownloadPath) Then

@@ -18,11 +18,11 @@ Partial Public Class Form1
 
         Dim sPath As String = oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText
         Dim objMHT As mht
-        Dim fc As New mhtImageCollection
+        Dim mhtImages As New mhtImageCollection
         objMHT = New mht
         Using logo As Drawing.Image = Drawing.Image.FromFile(sPath)
-            fc.add(New mhtImage(logo, sPath, Drawing.Imaging.ImageFormat.Jpeg))
-            objMHT.sendMHTFile(objMHT.convertHTMLToMHTString(WebBrowser1.DocumentText, fc), "Booking.mht")
+            mhtImages.add(New mhtImage(logo, sPath, Drawing.Imaging.ImageFormat.Jpeg))
+            objMHT.sendMHTFile(objMHT.convertHTMLToMHTString(WebBrowser1.DocumentText, mhtImages), "Booking.mht")
         End Using
 
 
@@ -48,18 +48,18 @@ Partial Public Class Form1
     Function getUserSignON() As String
 
         Try
-            Dim objXml As New Xml.XmlDocument
-            Dim AgentSignOn, AgentSignOn1 As String
-            Dim OPArray As Short
+            Dim objXml As Xml.XmlDocument
+            Dim AgentSignOn, SignOnLine As String
+            Dim TokenCount As Short
 
             objXml = Send_FP_Command("OP/W*")
 
             ' Only the third LINE of the reply is read.
-            AgentSignOn1 = (objXml.GetElementsByTagName("LINE").Item(2)).InnerText
-            OPArray = AgentSignOn1.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries).Length
+            SignOnLine = (objXml.GetElementsByTagName("LINE").Item(2)).InnerText
+            TokenCount = SignOnLine.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries).Length
 
             ' Takes the third token from the end of the line.
-            AgentSignOn = AgentSignOn1.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(OPArray - 3)
+            AgentSignOn = SignOnLine.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(TokenCount - 3)
 
             ' A token whose characters after the first are all numeric is reported as an NDC
             ' sign-on instead of being reformatted.
@@ -68,7 +68,7 @@ Partial Public Class Form1
             Else
                 ' The line's third token is put in front, and a slash goes before the token's last
                 ' two characters, so "ABCDE" becomes "ABC/DE" after that prefix.
-                AgentSignOn = AgentSignOn1.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(2) & AgentSignOn.Substring(0, AgentSignOn.Length - 2) & "/" & AgentSignOn.Substring(AgentSignOn.Length - 2)
+                AgentSignOn = SignOnLine.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(2) & AgentSignOn.Substring(0, AgentSignOn.Length - 2) & "/" & AgentSignOn.Substring(AgentSignOn.Length - 2)
             End If
 
             Return AgentSignOn
@@ -85,32 +85,31 @@ Partial Public Class Form1
     Function getUserPCC() As String
 
         Try
-            Dim objXml As New Xml.XmlDocument
-            Dim AgentPCC, AgentPCC1 As String
-            Dim OPArray, i As Short
+            Dim objXml As Xml.XmlDocument
+            Dim AgentPCC, ReplyLine As String
+            Dim LastTokenIndex, i As Short
 
             objXml = Send_FP_Command("OP/W*")
 
-            AgentPCC1 = ""
+            ReplyLine = ""
             AgentPCC = ""
             For i = 0 To objXml.GetElementsByTagName("LINE").Count - 1
-                AgentPCC1 = (objXml.GetElementsByTagName("LINE").Item(i)).InnerText
+                ReplyLine = (objXml.GetElementsByTagName("LINE").Item(i)).InnerText
                 ' " AG/" is tested first, so a line holding both forms takes this branch.
-                If AgentPCC1.Contains(" AG/") Then
-                    OPArray = AgentPCC1.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries).Length - 1
-                    ' OPArray is the last index here, so OPArray - 2 is the third token from the
-                    ' end.
-                    AgentPCC = AgentPCC1.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(OPArray - 2)
+                If ReplyLine.Contains(" AG/") Then
+                    LastTokenIndex = ReplyLine.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries).Length - 1
+                    ' LastTokenIndex - 2 is the third token from the end.
+                    AgentPCC = ReplyLine.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(LastTokenIndex - 2)
                     ' InStr is 1-based and returns 0 when "/" is absent; as a start index it keeps
                     ' the text after the slash.
                     If InStr(AgentPCC, "/") > 0 Then
                         AgentPCC = AgentPCC.Substring(InStr(AgentPCC, "/"))
                     End If
                     Exit For
-                ElseIf AgentPCC1.Contains(" AG ") Then
-                    OPArray = AgentPCC1.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries).Length - 1
+                ElseIf ReplyLine.Contains(" AG ") Then
+                    LastTokenIndex = ReplyLine.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries).Length - 1
                     ' Fourth token from the end, unlike the " AG/" branch.
-                    AgentPCC = AgentPCC1.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(OPArray - 3)
+                    AgentPCC = ReplyLine.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)(LastTokenIndex - 3)
                     If IsNumeric(AgentPCC.Substring(1)) Then
                         AgentPCC = "NDC Sign-On."
                     Else
@@ -135,22 +134,20 @@ Partial Public Class Form1
     Private Function Return_Segment_Nos() As Integer()
         ' Sized by the total of air, hotel, car and ARNK segments; a booking with none gives an
         ' empty array.
-        Dim iDistinctArray(objXmlPNR.GetElementsByTagName("AirSeg").Count + _
+        Dim SegmentNos(objXmlPNR.GetElementsByTagName("AirSeg").Count + _
                            objXmlPNR.GetElementsByTagName("HtlSeg").Count + _
                            objXmlPNR.GetElementsByTagName("CarSeg").Count + _
                            objXmlPNR.GetElementsByTagName("ARNK").Count - 1) As Integer
 
         ' Reads SegNum elements in document order; the booking needs at least one SegNum per
         ' counted segment, or Item(x) returns Nothing and this throws.
-        For x As Integer = 0 To iDistinctArray.Length - 1
-            iDistinctArray(x) = CInt(objXmlPNR.GetElementsByTagName("SegNum").Item(x).InnerText)
+        For x As Integer = 0 To SegmentNos.Length - 1
+            SegmentNos(x) = CInt(objXmlPNR.GetElementsByTagName("SegNum").Item(x).InnerText)
         Next
 
         ' Sorted ascending before duplicates are removed.
-        Array.Sort(iDistinctArray)
-        Dim distinct As Integer() = GetDistinctValues(Of Integer)(iDistinctArray)
-
-        Return distinct
+        Array.Sort(SegmentNos)
+        Return GetDistinctValues(Of Integer)(SegmentNos)
 
     End Function
     Private Sub pcbAd_Banner_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pcbAd_Banner.Click

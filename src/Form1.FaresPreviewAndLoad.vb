@@ -72,7 +72,7 @@ Partial Public Class Form1
         On Error Resume Next
         clbFares.Items.Clear()
         Refresh_Fields(True)
-        Dim fareDatawithTax As String
+        Dim baseDecPos As String
         Dim Index As Integer = 0
         If chkTicketNo.Checked Then
             Index = getItemIndexForFareCalculation(ddlPsgrName.SelectedIndex, ddlTicketNo.Text.Substring(0, 13))
@@ -88,19 +88,18 @@ Partial Public Class Form1
         ' Amounts are digit strings with a separate decimal-place count. For example, "12345" with
         ' 2 becomes "123.45". A count longer than the string makes Insert throw, and On Error
         ' Resume Next skips it.
-        fareDatawithTax = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("BaseDecPos").InnerText
+        baseDecPos = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("BaseDecPos").InnerText
 
         Dim decPos As String = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("TotDecPos").InnerText
         Dim amtlen As Integer = 0
-        Dim decloc As Integer = 0
         ' When the quote's base currency differs from CurrencyCode, the equivalent amount is shown
         ' instead of the base fare.
         If objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("BaseFareCurrency").InnerText <> CurrencyCode Then
-            Dim DecimalPos1 As String = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("EquivDecPos").InnerText
-            amtlen = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("EquivAmt").InnerText.Length - CInt(DecimalPos1)
+            Dim equivDecPos As String = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("EquivDecPos").InnerText
+            amtlen = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("EquivAmt").InnerText.Length - CInt(equivDecPos)
             txtBasicFare.Text = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("EquivAmt").InnerText.Insert(amtlen, ".")
         Else
-            amtlen = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("BaseFareAmt").InnerText.Length - CInt(fareDatawithTax)
+            amtlen = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("BaseFareAmt").InnerText.Length - CInt(baseDecPos)
             txtBasicFare.Text = objXmlFares.GetElementsByTagName("GenQuoteDetails").Item(Index).Item("BaseFareAmt").InnerText.Insert(amtlen, ".")
         End If
         txtPSF.Text = Return_PSF()
@@ -132,8 +131,6 @@ Partial Public Class Form1
         Me.clbFares.Items.Add("No fares Exist!!!")
 
         On Error Resume Next
-        Dim counter As Integer = 0
-        Const ApplicationName As String = "Boomerang"
         If objXmlTicket.HasChildNodes = False Then
             MessageBox.Show("No ticket information loaded.", ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -155,8 +152,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Create_BaggageObjects()
-        Dim objXml As XmlDocument = New XmlDocument
-        Dim Command, SaveFareData As String
+        Dim objXml As XmlDocument
+        Dim FareCommand As String
         Dim Result As String = ""
 
         'Cnt for how many times stored fare has to be executed (in case there are more than 1 fare)
@@ -164,8 +161,7 @@ Partial Public Class Form1
         Dim objXmlFareData As XmlDocument
         Try
             objXmlFareData = New XmlDocument
-            Command = "*ff"
-            objXml = Send_FP_Command(Command)
+            objXml = Send_FP_Command("*ff")
             ' Counts FQ/FB lines up to and including the line that names the selected ticket or
             ' passenger. The count becomes the stored-fare number sent as "*ff<n>".
             For i As Integer = 0 To objXml.GetElementsByTagName("LINE").Count - 1
@@ -185,8 +181,8 @@ Partial Public Class Form1
             Next
 
             If cnt > 0 Then
-                SaveFareData = "*ff" & cnt
-                Result = Send_FP_Command(SaveFareData, True)
+                FareCommand = "*ff" & cnt
+                Result = Send_FP_Command(FareCommand, True)
                 objXmlFareData.LoadXml(Result)
                 '<?xml version="1.0"?>
                 Result = Result.Replace("<?xml version=" & Chr(34) & "1.0" & Chr(34) & "?>", "<?xml version=" & Chr(34) & "1.0" & Chr(34) & "?>" & "<Root>")
@@ -197,14 +193,14 @@ Partial Public Class Form1
             If objXmlFareData.InnerText.Trim = "" Then Exit Sub
 
             If InStr(objXmlFareData.GetElementsByTagName("LINE").Item(objXmlFareData.GetElementsByTagName("LINE").Count - 1).InnerText, ")") > 0 Then
-                Dim LastLine As String = ""
+                Dim NextPage As String = ""
                 ' Keeps sending "MD" while the last LINE of the newest response contains ")". Each
                 ' response is appended to Result without its XML declaration.
                 While InStr(objXmlFareData.GetElementsByTagName("LINE").Item(objXmlFareData.GetElementsByTagName("LINE").Count - 1).InnerText, ")") > 0
-                    SaveFareData = "MD"
-                    LastLine = Send_FP_Command(SaveFareData, True)
-                    Result &= LastLine.Replace("<?xml version=" & Chr(34) & "1.0" & Chr(34) & "?>", "")
-                    objXmlFareData.LoadXml(LastLine)
+                    FareCommand = "MD"
+                    NextPage = Send_FP_Command(FareCommand, True)
+                    Result &= NextPage.Replace("<?xml version=" & Chr(34) & "1.0" & Chr(34) & "?>", "")
+                    objXmlFareData.LoadXml(NextPage)
                 End While
             End If
 
@@ -265,11 +261,11 @@ Partial Public Class Form1
         Dim flag_AppCurr_Fare_Exists As Boolean = False
         For i As Integer = 0 To tmp.Length - 1
             If CBool(InStr(tmp(i), CurrencyCode)) Then flag_AppCurr_Fare_Exists = True
-            If flag_AppCurr_Fare_Exists = True And IsNumeric(tmp(i).ToString) Then
+            If flag_AppCurr_Fare_Exists = True And IsNumeric(tmp(i)) Then
                 If txt_tobe_Assigned.Name = "txtBasicFare" Then
-                    Me.Basic_Fare = CDbl(IIf(IsNumeric(tmp(i).ToString), tmp(i).ToString, 0))
+                    Me.Basic_Fare = CDbl(tmp(i))
                 ElseIf txt_tobe_Assigned.Name = "txtTotalFare" Then
-                    Me.Total_Fare = CDbl(IIf(IsNumeric(tmp(i).ToString), tmp(i).ToString, 0))
+                    Me.Total_Fare = CDbl(tmp(i))
                     ' Uses whatever Basic_Fare holds from the FARE line processed earlier. The
                     ' checked list is replaced by one combined "XT" entry.
                     Me.txtTotalTaxes.Text = Me.Total_Fare - Me.Basic_Fare
@@ -277,7 +273,7 @@ Partial Public Class Form1
                     Me.clbFares.Items.Clear()
                     Me.clbFares.Items.Insert(0, Me.Total_Taxes)
                 End If
-                txt_tobe_Assigned.Text = IIf(IsNumeric(tmp(i).ToString), tmp(i).ToString, 0)
+                txt_tobe_Assigned.Text = tmp(i)
                 Exit For
             End If
         Next
@@ -384,7 +380,7 @@ Partial Public Class Form1
                     e.Handled = True
                 End If
 
-            Case ChrW(8) 'BackSpace
+            Case ControlChars.Back
                 e.Handled = False
             Case Else
                 e.Handled = True
@@ -401,11 +397,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub txtBasicFare_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBasicFare.TextChanged, txtTotalFare.TextChanged, txtTotalTaxes.TextChanged
-        Dim sender_current_val As TextBox = CType(sender, TextBox)
+        Dim senderBox As TextBox = CType(sender, TextBox)
         ' A number is shown with two decimals and thousands separators, so 1234.6 shows as
         ' "1,234.60"; other text is left as typed. Setting Text raises this handler again. The
         ' second pass yields the same text, so it does not repeat further.
-        If IsNumeric(sender_current_val.Text) Then sender_current_val.Text = Format(CDbl(sender_current_val.Text), "#,###.00")
+        If IsNumeric(senderBox.Text) Then senderBox.Text = Format(CDbl(senderBox.Text), "#,###.00")
     End Sub
 
 #End Region
@@ -500,8 +496,7 @@ Partial Public Class Form1
         Try
             Dim SMS_ws As New SMS_webservice.Service
             SMS_ws.Url = My.Settings.Boomerang_SMS_webservice_Service
-            Dim ds As DataSet = New DataSet
-            ds = SMS_ws.Check_Application_Version(ApplicationID)
+            Dim ds As DataSet = SMS_ws.Check_Application_Version(ApplicationID)
 
             ' When the service returns nothing, the user settings and air class file versions are
             ' checked instead.

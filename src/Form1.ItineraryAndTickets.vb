@@ -116,7 +116,7 @@ Partial Public Class Form1
         sHTML = sHTML & "</table><div id='printAd'>"
 
         ds = Get_Ad_for_Tkt_Print(Common.ApplicationID, Date.Now.ToShortDateString, getUserPCC())
-        If ds Is Nothing = False Then
+        If ds IsNot Nothing Then
             sHTML = sHTML & "<hr><br>"
         End If
 
@@ -140,9 +140,9 @@ Partial Public Class Form1
     Private Sub fillTickets(ByVal Passenger_No As Integer)
 
         Dim booFound As Boolean
-        Dim sVNDRPNR As String
+        Dim sTicketNo As String
         Dim i, j As Integer
-        Dim strTEQ As String
+        Dim strHteName As String
         Dim strTicket As String
         Dim iAfterID As Short
         Dim iIndex As Short
@@ -158,14 +158,14 @@ Partial Public Class Form1
                         If objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText.Replace(" ", "").Length >= 13 Then   'if SSR doesnt contain valid ticket number in next tag
                             If Not ddlTicketNo.Items.Contains(objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText.Replace(" ", "").Substring(0, 13)) Then
                                 If InStr(objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText, "/") > 0 Then
-                                    sVNDRPNR = objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText
+                                    sTicketNo = objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText
                                     ' A conjunction range keeps the first 10 characters plus
                                     ' everything after the slash, e.g. "0161234567890/91" becomes
                                     ' "016123456791". It is checked again here because the test
                                     ' above used the 13-character form.
-                                    sVNDRPNR = sVNDRPNR.Substring(0, 10) + sVNDRPNR.Substring(InStr(sVNDRPNR, "/"))
-                                    If Not ddlTicketNo.Items.Contains(sVNDRPNR) Then
-                                        ddlTicketNo.Items.Add(sVNDRPNR)
+                                    sTicketNo = sTicketNo.Substring(0, 10) + sTicketNo.Substring(InStr(sTicketNo, "/"))
+                                    If Not ddlTicketNo.Items.Contains(sTicketNo) Then
+                                        ddlTicketNo.Items.Add(sTicketNo)
                                     End If
                                 Else
                                     ddlTicketNo.Items.Add(objXmlPNR.GetElementsByTagName("ProgramaticSSR").Item(i).NextSibling.InnerText.Replace(" ", "").Substring(0, 13))
@@ -232,8 +232,8 @@ Partial Public Class Form1
                     If strTicket.Length >= 13 Then
                         ' An empty separator array splits on whitespace, and the second token is
                         ' the name. The combo name with spaces turned to "/" must contain it.
-                        strTEQ = strTicket.Split(New String() {}, StringSplitOptions.RemoveEmptyEntries)(1)
-                        If (InStr(strTicket, "*TE0") > 0) And (ddlPsgrName.SelectedItem.ToString.Replace(" ", "/").Contains(strTEQ)) Then
+                        strHteName = strTicket.Split(New String() {}, StringSplitOptions.RemoveEmptyEntries)(1)
+                        If (InStr(strTicket, "*TE0") > 0) And (ddlPsgrName.SelectedItem.ToString.Replace(" ", "/").Contains(strHteName)) Then
                             ' The last token after the final space is taken as the ticket number.
                             ' InStrRev is 1-based, so Substring starts just after that space.
                             ddlTicketNo.Items.Add(strTicket.Substring(InStrRev(strTicket, " ")))
@@ -266,16 +266,14 @@ Partial Public Class Form1
 
     Function FillTickets_from_crs(ByVal xmlTkt As XmlDocument) As XmlDocument
 
-        Dim strMY As String
-        Dim strCMD As String
+        Dim strNextPage As String
         Dim strHTE As String
 
         ' With no resolver, external DTDs and entities in the host response are not fetched during
         ' LoadXml.
         xmlTkt.XmlResolver = Nothing
 
-        strCMD = "*HTE"
-        strHTE = Send_FP_Command(strCMD, True)
+        strHTE = Send_FP_Command("*HTE", True)
 
         xmlTkt.LoadXml(strHTE)
 
@@ -287,11 +285,10 @@ Partial Public Class Form1
         ' until a page's last line has no ")". The loop has no page limit.
         If InStr(xmlTkt.GetElementsByTagName("LINE").Item(xmlTkt.GetElementsByTagName("LINE").Count - 1).InnerText, ")") > 0 Then
             Do While True
-                strCMD = "MD"
-                strMY = Send_FP_Command(strCMD, True)
+                strNextPage = Send_FP_Command("MD", True)
 
-                strHTE &= strMY.Replace("<?xml version=""1.0""?>", "")
-                xmlTkt.LoadXml(strMY)
+                strHTE &= strNextPage.Replace("<?xml version=""1.0""?>", "")
+                xmlTkt.LoadXml(strNextPage)
 
                 If InStr(xmlTkt.GetElementsByTagName("LINE").Item(xmlTkt.GetElementsByTagName("LINE").Count - 1).InnerText, ")") > 0 Then
 
@@ -366,11 +363,7 @@ Partial Public Class Form1
 
     Private Function getTerms() As String
 
-        Dim strReturn As String
-
-        strReturn = "IMPORTANT INFORMATION FOR TRAVELERS WITH ELECTRONIC TICKETS - PLEASE READ<br>Carriage and other services provided by the carries are subject to conditions of carriage, which are hereby incorporated by reference. These conditions may be obtained from the issuing carrier. <br><br><b>Positive identification required for airport check-in <br>Notice:</b><br><br>Transportation and other Services provided by the carrier are subjected to conditions of contract and other important notices. Please ensure that you have received these notices, and if not, contact the travel agent or issuing carrier to obtain a copy prior to the commencement of your trip.<br>If the passenger journey involves an ultimate destination or stop in a country other than the country of departure, the Warsaw convention may be applicable and this convention governs and on most case limits the liability of carriers for death or personal injury and in respect of loss of or damage to baggage.<br>IATA Ticket Notice:  http://www.travel-docs.example/eticket/iata/IATA_Notice.pdf<br>(Subject to change without prior notice)"
-
-        Return strReturn
+        Return "IMPORTANT INFORMATION FOR TRAVELERS WITH ELECTRONIC TICKETS - PLEASE READ<br>Carriage and other services provided by the carries are subject to conditions of carriage, which are hereby incorporated by reference. These conditions may be obtained from the issuing carrier. <br><br><b>Positive identification required for airport check-in <br>Notice:</b><br><br>Transportation and other Services provided by the carrier are subjected to conditions of contract and other important notices. Please ensure that you have received these notices, and if not, contact the travel agent or issuing carrier to obtain a copy prior to the commencement of your trip.<br>If the passenger journey involves an ultimate destination or stop in a country other than the country of departure, the Warsaw convention may be applicable and this convention governs and on most case limits the liability of carriers for death or personal injury and in respect of loss of or damage to baggage.<br>IATA Ticket Notice:  http://www.travel-docs.example/eticket/iata/IATA_Notice.pdf<br>(Subject to change without prior notice)"
 
     End Function
 

@@ -141,8 +141,8 @@ Partial Public Class Form1
         Dim lConfNo As String
         Dim RateDecPos As Integer
         Dim lTotalFare As String
-        Dim SegNum, lFlightStatus As String
-        Dim HotelsLen, TotalFareLen As Integer
+        Dim SegNum, lStatus As String
+        Dim RateAmtLen, TotalFareLen As Integer
         Dim lRateCode As String
         Dim lSegment As System.Xml.XmlNode
         lSegment = objXmlPNR.SelectSingleNode("//SegNum[text()=" & SegIndex & "]").ParentNode
@@ -160,16 +160,16 @@ Partial Public Class Form1
         RateDecPos = lSegment.Item("RateDecPos").InnerText
         'Added for charges to be taken from sell Message
         lRateCurr = lSegment.Item("Currency").InnerText
-        HotelsLen = lSegment.Item("RateAmt").InnerText.Length
+        RateAmtLen = lSegment.Item("RateAmt").InnerText.Length
         ' Puts the decimal point RateDecPos digits from the right and prefixes the currency. For
         ' example, RateAmt 12500 with RateDecPos 2 and currency USD gives USD125.00. If RateDecPos
         ' failed to convert it stays 0, and the result is 12500 with a trailing point.
-        lRate = lRateCurr & lSegment.Item("RateAmt").InnerText.Insert(HotelsLen - RateDecPos, ".")
+        lRate = lRateCurr & lSegment.Item("RateAmt").InnerText.Insert(RateAmtLen - RateDecPos, ".")
         ' The Fld with ID TR is read from the node after the hotel segment, its optional fields.
         ' The hotel's RateDecPos places its decimal point.
         TotalFareLen = lSegment.NextSibling.SelectSingleNode("Fld[ID='TR']/Contents").InnerText.Length
         lTotalFare = lSegment.NextSibling.SelectSingleNode("Fld[ID='TR']/Contents").InnerText.Insert(TotalFareLen - RateDecPos, ".")
-        lFlightStatus = objLocalData.DecodeSegmentStatus(lSegment.Item("Status").InnerText)
+        lStatus = objLocalData.DecodeSegmentStatus(lSegment.Item("Status").InnerText)
 
         'changes end middle ware
 
@@ -178,7 +178,7 @@ Partial Public Class Form1
         "<tr><td>Booking:</td><td>" & lRateCode & "</b></td><td>No of Persons:</td><td>" & lNoOfPersons & "</td></tr>" & _
         "<tr><td>Check-In:</td><td>" & lFromDate & "</td><td>Check-Out</td><td>" & lToDate & " </td></tr>" & _
         "<tr><td>No of rooms:</td><td>" & lNoOfRooms & "</td><td>No of Nights:</td><td>" & lNoOfNights & "</td></tr>" & _
-        "<tr><td>Status:</td><td>" & lFlightStatus & "</td><td>Confirmation:</td><td>" & lConfNo & "</td></tr>" & _
+        "<tr><td>Status:</td><td>" & lStatus & "</td><td>Confirmation:</td><td>" & lConfNo & "</td></tr>" & _
         "<tr><td>Per day fare:</td><td>" & lRate & "</td><td>Total Fare:</td><td>" & lTotalFare & "</td></tr>" & _
         "<tr><td colspan='4'><hr></td></tr>"
     End Sub
@@ -202,7 +202,7 @@ Partial Public Class Form1
         Dim FromTime, ToTime As String
         Dim lNoOfCars As String
         Dim lCarType, lCarLoc, lCarName As String
-        Dim SegNum, lFlightStatus As String
+        Dim SegNum, lStatus As String
         Dim lRate, lConfNo As String
 
         Dim lSegment As System.Xml.XmlNode
@@ -232,7 +232,7 @@ Partial Public Class Form1
         ' point inserted.
         lRate = lSegment.NextSibling.SelectSingleNode("Fld[ID='AT']/Contents").InnerText
 
-        lFlightStatus = objLocalData.DecodeSegmentStatus(lSegment.Item("Status").InnerText)
+        lStatus = objLocalData.DecodeSegmentStatus(lSegment.Item("Status").InnerText)
         strItinerary = strItinerary & _
         "<tr><td colspan='2'><b>" & SegNum & " - " & lCarName & "</td>" & _
         "<td>Cars:</td><td>" & lNoOfCars & "</td></tr>" & _
@@ -240,7 +240,7 @@ Partial Public Class Form1
         "<tr><td>Drop-Off:</td><td colspan='3'>" & lToDate & " " & ToTime & "</td></tr>" & _
         "<tr><td>Car Type:</td><td colspan='3'>" & lCarType & "</td></tr>" & _
         "<tr><td>Approx.Total:</td><td colspan='3'>" & lRate & "</td></tr>" & _
-        "<tr><td>Status:</td><td>" & lFlightStatus & "</td><td>Confirmation:</td><td>" & lConfNo & "</td></tr>" & _
+        "<tr><td>Status:</td><td>" & lStatus & "</td><td>Confirmation:</td><td>" & lConfNo & "</td></tr>" & _
          "<tr><td colspan='4'><hr></td></tr>"
     End Sub
 
@@ -296,24 +296,22 @@ Partial Public Class Form1
                     ' amount. An item shorter than three characters makes Substring throw, and an
                     ' item exactly three long gives an empty, non-numeric string and is skipped.
                     If IsNumeric(clbFares.Items(i).ToString().Substring(3)) Then
-                        If IsNumeric(clbFares.Items(i).ToString().Substring(3)) = True Then
-                            ' The amount is the last space-separated token, converted to Double
-                            ' using the current culture.
-                            nFareAmt = clbFares.Items(i).ToString.Split(" ")(clbFares.Items(i).ToString.Split(" ").Length() - 1)
-                            ' The format "#,###.00" shows 1234.5 as 1,234.50 and 0.5 as .50, with
-                            ' no leading zero.
-                            TaxesHtml += "" _
-                                + "<tr>" _
-                                + "<td>" _
-                                  + "Tax Charges" _
-                                  + " " _
-                                  + "(" + clbFares.Items(i).ToString.Substring(0, 3) + ")" _
-                                  + ":</td>" _
-                                  + "<td align='right' colspan='4'>" _
-                                  + Format(nFareAmt * nExchangeRate, "#,###.00") _
-                                  + "</td>" _
-                                + "</tr>"
-                        End If
+                        ' The amount is the last space-separated token, converted to Double
+                        ' using the current culture.
+                        nFareAmt = clbFares.Items(i).ToString.Split(" ")(clbFares.Items(i).ToString.Split(" ").Length() - 1)
+                        ' The format "#,###.00" shows 1234.5 as 1,234.50 and 0.5 as .50, with
+                        ' no leading zero.
+                        TaxesHtml += "" _
+                            + "<tr>" _
+                            + "<td>" _
+                              + "Tax Charges" _
+                              + " " _
+                              + "(" + clbFares.Items(i).ToString.Substring(0, 3) + ")" _
+                              + ":</td>" _
+                              + "<td align='right' colspan='4'>" _
+                              + Format(nFareAmt * nExchangeRate, "#,###.00") _
+                              + "</td>" _
+                            + "</tr>"
                     End If
                 Next
             End If

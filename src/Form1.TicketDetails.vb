@@ -18,19 +18,19 @@ Partial Public Class Form1
         Dim input As String()
 
         If objXmlTicket.GetElementsByTagName("Txt").Count > 0 Then
-            Dim o As Object = CreateObject("LocalData.Airline")
+            Dim objAirline As Object = CreateObject("LocalData.Airline")
             input = objXmlTicket.GetElementsByTagName("Txt").Item(objXmlTicket.GetElementsByTagName("Txt").Count - 1).InnerText.Split(" ")
             If input(input.Length - 2) <> "" Then
-                o.Code = input(input.Length - 2)
+                objAirline.Code = input(input.Length - 2)
             Else
-                o.Code = input(input.Length - 3)
+                objAirline.Code = input(input.Length - 3)
             End If
 
             If CodeOnly Then
-                Return o.Code
+                Return objAirline.Code
             Else
                 ' Name is read after Code is set on the same object.
-                Return o.Name & " - " & o.Code
+                Return objAirline.Name & " - " & objAirline.Code
             End If
         Else
             Return ""
@@ -225,9 +225,9 @@ Partial Public Class Form1
         ' The frequent flyer record is matched on AbsNameNum equal to the dropdown index, so the
         ' dropdown order must follow the PNR name numbers. If no record matches, the label is
         ' cleared.
-        If Not IsNothing(objXmlPNR.SelectSingleNode("//FreqCustInfo[AbsNameNum=" & CStr(ddlPsgrName.SelectedIndex) & "]")) Then
-            If CDbl(objXmlPNR.SelectSingleNode("//FreqCustInfo[AbsNameNum=" & CStr(ddlPsgrName.SelectedIndex) & "]")("AbsNameNum").InnerText) = ddlPsgrName.SelectedIndex Then
-                lblFreqFlyerNo.Text = objXmlPNR.SelectSingleNode("//FreqCustInfo[AbsNameNum=" & CStr(ddlPsgrName.SelectedIndex) & "]")("FreqCustNum").InnerText
+        If Not IsNothing(objXmlPNR.SelectSingleNode("//FreqCustInfo[AbsNameNum=" & ddlPsgrName.SelectedIndex & "]")) Then
+            If CDbl(objXmlPNR.SelectSingleNode("//FreqCustInfo[AbsNameNum=" & ddlPsgrName.SelectedIndex & "]")("AbsNameNum").InnerText) = ddlPsgrName.SelectedIndex Then
+                lblFreqFlyerNo.Text = objXmlPNR.SelectSingleNode("//FreqCustInfo[AbsNameNum=" & ddlPsgrName.SelectedIndex & "]")("FreqCustNum").InnerText
             End If
         Else
             lblFreqFlyerNo.Text = ""
@@ -237,7 +237,7 @@ Partial Public Class Form1
         ' missing, Substring fails and the label is left as it was.
         lblFormofPmt.Text = objXmlTicket.GetElementsByTagName("TextMsg").Item(2).InnerText.Substring(objXmlTicket.GetElementsByTagName("TextMsg").Item(2).InnerText.IndexOf("FOP:")).Replace("FOP:", "")
 
-        lblTourCode.Text = IIf(objXmlFares.GetElementsByTagName("TourCode").Item(0).InnerText = "", "", objXmlFares.GetElementsByTagName("TourCode").Item(0).InnerText)
+        lblTourCode.Text = objXmlFares.GetElementsByTagName("TourCode").Item(0).InnerText
         lblFOID.Text = ""
 
     End Sub
@@ -284,11 +284,7 @@ Partial Public Class Form1
                 End If
             Next
             txtBasicFare.Text = IIf(txtBasicFare.Text = "", 0, txtBasicFare.Text)
-            If IsNumeric(clbFares.Items(0).ToString.Substring(3)) Then
-                txtTotalFare.Text = CDbl(txtPSFAmt.Text) + CDbl(txtBasicFare.Text) + TotalTaxes + CustomerFee
-            Else
-                txtTotalFare.Text = CDbl(txtPSFAmt.Text) + CDbl(txtBasicFare.Text) + TotalTaxes + CustomerFee
-            End If
+            txtTotalFare.Text = CDbl(txtPSFAmt.Text) + CDbl(txtBasicFare.Text) + TotalTaxes + CustomerFee
         Else
             txtTotalFare.Text = CDbl(txtPSFAmt.Text) + CDbl(txtBasicFare.Text) + TotalTaxes + CustomerFee
         End If
@@ -308,7 +304,6 @@ Partial Public Class Form1
 
     Private Sub getPassportDetails()
         PassportDetails = New List(Of String)
-        PassportDetails.Clear()
 
         For Each oNode As XmlNode In objXmlPNR.GetElementsByTagName("NonProgramaticSSR")
             If oNode.InnerText <> "" Then
@@ -362,11 +357,10 @@ Partial Public Class Form1
     Private Function getSeatsInformation(ByVal segnum As String, ByVal PaxNo As Integer) As String
         Dim retVal As String
         Dim oLocalDat = CreateObject("LocalData.LocalData")
-        Dim Seat As String = ""
         Dim NumPsgr As Integer
         Dim Locn As String = ""
         Dim i As Integer
-        Dim j As Integer, R As Integer
+        Dim j As Integer
 
         Try
             retVal = ""
@@ -379,15 +373,12 @@ Partial Public Class Form1
                         ' SeatAssignment elements are read as blocks of NumPsgr, one block per
                         ' SeatSeg in the same order. For example, NumPsgr 3 at i = 2 gives j from
                         ' 6 to 8.
-                        R = CInt((i) * (NumPsgr))
-                        For j = R To (i * NumPsgr + NumPsgr) - 1
+                        For j = i * NumPsgr To (i * NumPsgr + NumPsgr) - 1
                             If CDbl(objXmlPNR.GetElementsByTagName("SeatAssignment").Item(j)("AbsNameNum").InnerText) = PaxNo Then
                                 Locn = objXmlPNR.GetElementsByTagName("SeatAssignment").Item(j)("Locn").InnerText
                                 ' A leading zero is dropped: "09A" becomes "9A".
                                 Locn = IIf(CDbl(Locn.Substring(0, 1)) = 0, Locn.Substring(1), Locn)
-                                Seat = "<td>Seat No:</td><td>" + Locn + "</td>"
-                                retVal = Seat
-                                Return retVal
+                                Return "<td>Seat No:</td><td>" + Locn + "</td>"
                             End If
                         Next
                     End If
@@ -404,24 +395,23 @@ Partial Public Class Form1
 
     Private Function getInFlightServices(ByVal segNum As String) As String
         ' This is sent as a host command on every call.
-        Dim sendCommand As String = "*SVC"
-        Dim retXML As XmlDocument = Common.Send_FP_Command(sendCommand)
+        Dim retXML As XmlDocument = Common.Send_FP_Command("*SVC")
         Dim retVal As String = ""
         Dim i As Integer
-        Dim strFormat() As String
+        Dim strTokens() As String
 
         ' The first token of a matching line is the segment number. The result joins that line's
         ' second-to-last token with the last token of the next line, split on spaces and "/". With
         ' no match it returns "".
         For i = 0 To retXML.GetElementsByTagName("LINE").Count - 1
-            strFormat = retXML.GetElementsByTagName("LINE").Item(i).InnerText.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)
+            strTokens = retXML.GetElementsByTagName("LINE").Item(i).InnerText.Split(New String() {" "}, StringSplitOptions.RemoveEmptyEntries)
 
-            If strFormat.Length > 0 Then
-                If strFormat(0) = segNum Then
-                    retVal = strFormat(strFormat.Length - 2)
-                    strFormat = retXML.GetElementsByTagName("LINE").Item(i + 1).InnerText.Split(New String() {" ", "/"}, StringSplitOptions.RemoveEmptyEntries)
-                    If strFormat.Length > 0 Then
-                        retVal = retVal + ", " + strFormat(strFormat.Length - 1)
+            If strTokens.Length > 0 Then
+                If strTokens(0) = segNum Then
+                    retVal = strTokens(strTokens.Length - 2)
+                    strTokens = retXML.GetElementsByTagName("LINE").Item(i + 1).InnerText.Split(New String() {" ", "/"}, StringSplitOptions.RemoveEmptyEntries)
+                    If strTokens.Length > 0 Then
+                        retVal = retVal + ", " + strTokens(strTokens.Length - 1)
                     End If
                     Exit For
                 End If

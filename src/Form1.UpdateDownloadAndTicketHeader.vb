@@ -21,26 +21,25 @@ Partial Public Class Form1
         Dim StartPoint As Integer
         Dim Updates_FileDownloaded As String
 
-        'Get Version File Name from FinalAutoUpdateURL
-        Dim fileName As String
-        fileName = MainAppUrl
-        StartPoint = fileName.LastIndexOf("/"c)
-        Updates_FileDownloaded = fileName.Substring(StartPoint + 1, fileName.Length - StartPoint - 1)
+        'Get Version File Name from MainAppUrl
+        Dim updateUrl As String = MainAppUrl
+        StartPoint = updateUrl.LastIndexOf("/"c)
+        Updates_FileDownloaded = updateUrl.Substring(StartPoint + 1, updateUrl.Length - StartPoint - 1)
 
 
-        'Get File Directory from path in Final AutoUpdateURL from config file
-        Dim UpdatesDownloadFolder As String = oXmlUserSettings.GetElementsByTagName("Updates_DownloadFolder").Item(0).InnerText & "\" & Updates_FileDownloaded
+        'Get File Directory from the Updates_DownloadFolder user setting
+        Dim downloadFilePath As String = oXmlUserSettings.GetElementsByTagName("Updates_DownloadFolder").Item(0).InnerText & "\" & Updates_FileDownloaded
 
         'Get Local User Temporary Folder if settings file have empty link
         If oXmlUserSettings.GetElementsByTagName("Updates_DownloadFolder").Item(0).InnerText.Trim = "" Then
-            UpdatesDownloadFolder = System.IO.Path.GetTempPath() & Updates_FileDownloaded
+            downloadFilePath = System.IO.Path.GetTempPath() & Updates_FileDownloaded
         End If
 
-        UpdateVersionFilePath = UpdatesDownloadFolder
+        UpdateVersionFilePath = downloadFilePath
         UpdateVersionFileName = Updates_FileDownloaded
 
 
-        Dim uri As New Uri(fileName)
+        Dim uri As New Uri(updateUrl)
         httpReq = WebRequest.Create(uri)
 
         httpRes = httpReq.GetResponse()
@@ -48,8 +47,8 @@ Partial Public Class Form1
         totalBytes = httpRes.ContentLength
         currentBytes = 0
         Using wc As New WebClient()
-            Using stream = wc.OpenRead(New Uri(fileName))
-                Using fs = New System.IO.FileStream(UpdatesDownloadFolder, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+            Using stream = wc.OpenRead(New Uri(updateUrl))
+                Using fs = New System.IO.FileStream(downloadFilePath, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
 
                     Dim read As Integer
                     Dim bytes(65535) As Byte
@@ -60,10 +59,7 @@ Partial Public Class Form1
                         currentBytes = currentBytes + read
 
 
-                        Dim fProgress As Double = Convert.ToDouble(currentBytes)
-                        Dim fSize As Double = Convert.ToDouble(totalBytes)
-                        Dim percentProgress As Double = fProgress / fSize
-                        Dim Progress As Integer = CInt(percentProgress * 100)
+                        Dim Progress As Integer = CInt(currentBytes / totalBytes * 100)
 
                         ' Without a length header the size is -1 and no progress is shown.
                         If totalBytes > 0 Then backgroundWorker1.ReportProgress(Progress)
@@ -105,23 +101,20 @@ Partial Public Class Form1
         grpUpdatePanel.Visible = False
         If UpdateVersionFilePath <> "" And UpdateVersionFileName <> "" Then
 
-            Dim tempFilePath As String = UpdateVersionFilePath
-            tempFilePath = tempFilePath.Replace(UpdateVersionFileName, "")
-            Dim file_Created As FileStream = Nothing
+            Dim downloadFolder As String = UpdateVersionFilePath.Replace(UpdateVersionFileName, "")
 
 
-            file_Created = File.Create(tempFilePath & "AutoUpdate.bat")
-            file_Created.Close()
+            File.Create(downloadFolder & "AutoUpdate.bat").Close()
 
-            Using bf_file_setup = New StreamWriter(tempFilePath & "AutoUpdate.bat", False)
-                bf_file_setup.WriteLine("Start /wait msiexec.exe /i """ & Trim(tempFilePath & UpdateVersionFileName) & """ /passive")
+            Using bf_file_setup = New StreamWriter(downloadFolder & "AutoUpdate.bat", False)
+                bf_file_setup.WriteLine("Start /wait msiexec.exe /i """ & Trim(downloadFolder & UpdateVersionFileName) & """ /passive")
                 bf_file_setup.WriteLine("Start C:\fp\swdir\Boomerang\Boomerang.exe")
-                bf_file_setup.WriteLine("Del """ & tempFilePath & "AutoUpdate.bat""")
+                bf_file_setup.WriteLine("Del """ & downloadFolder & "AutoUpdate.bat""")
             End Using
 
             Dim psi As New ProcessStartInfo
             psi.UseShellExecute = True
-            psi.FileName = tempFilePath & "AutoUpdate.bat"     'Filename of batch file
+            psi.FileName = downloadFolder & "AutoUpdate.bat"     'Filename of batch file
             psi.WorkingDirectory = ""
             psi.Verb = "runas"
             psi.WindowStyle = ProcessWindowStyle.Minimized
@@ -213,37 +206,37 @@ Partial Public Class Form1
         Dim column As DataColumn
 
         column = New DataColumn()
-        column.DataType = System.Type.GetType("System.String")
+        column.DataType = GetType(String)
         column.ColumnName = "airline"
         dtETicket.Columns.Add(column)
 
         column = New DataColumn()
-        column.DataType = System.Type.GetType("System.String")
+        column.DataType = GetType(String)
         column.ColumnName = "date"
         dtETicket.Columns.Add(column)
 
         column = New DataColumn()
-        column.DataType = System.Type.GetType("System.String")
+        column.DataType = GetType(String)
         column.ColumnName = "dep"
         dtETicket.Columns.Add(column)
 
         column = New DataColumn()
-        column.DataType = System.Type.GetType("System.String")
+        column.DataType = GetType(String)
         column.ColumnName = "arr"
         dtETicket.Columns.Add(column)
 
         column = New DataColumn()
-        column.DataType = System.Type.GetType("System.String")
+        column.DataType = GetType(String)
         column.ColumnName = "deptime"
         dtETicket.Columns.Add(column)
 
         column = New DataColumn()
-        column.DataType = System.Type.GetType("System.String")
+        column.DataType = GetType(String)
         column.ColumnName = "flight"
         dtETicket.Columns.Add(column)
 
         column = New DataColumn()
-        column.DataType = System.Type.GetType("System.String")
+        column.DataType = GetType(String)
         column.ColumnName = "status"
         dtETicket.Columns.Add(column)
 
@@ -262,8 +255,8 @@ Partial Public Class Form1
             If Not passenger_Node Is Nothing Then
                 Dim total_count As Integer = passenger_Node.SelectNodes("//GenQuoteDetails/TotAmt").Count
                 passenger_Node = passenger_Node.SelectSingleNode("//GenQuoteDetails[TotAmt='" & passenger_Node.PreviousSibling.PreviousSibling.Item("TotAmt").InnerText & "']")
-                Dim ch_Basic_Fare = passenger_Node.SelectNodes("following-sibling::GenQuoteDetails/TotAmt").Count
-                minus_index = total_count - ch_Basic_Fare
+                Dim followingFareCount = passenger_Node.SelectNodes("following-sibling::GenQuoteDetails/TotAmt").Count
+                minus_index = total_count - followingFareCount
             End If
             getItemIndexForFareCalculation = minus_index - 1
         Catch ex As XmlException
@@ -286,8 +279,8 @@ Partial Public Class Form1
                 Dim total_baseFare_count As Integer = passenger_Node.SelectNodes("//GenQuoteDetails/TotAmt").Count
                 passenger_Node = passenger_Node.SelectSingleNode("preceding-sibling::FareNumInfo[1]")
                 passenger_Node = passenger_Node.SelectSingleNode("following-sibling::AgntEnteredPsgrDescInfo[ApplesToAry/AppliesTo/AbsNameNum = '" & psgrIndex_to_search & "']").PreviousSibling.PreviousSibling
-                Dim ch_Basic_Fare = passenger_Node.SelectNodes("following-sibling::GenQuoteDetails/TotAmt").Count
-                minus_index = total_baseFare_count - ch_Basic_Fare
+                Dim followingFareCount = passenger_Node.SelectNodes("following-sibling::GenQuoteDetails/TotAmt").Count
+                minus_index = total_baseFare_count - followingFareCount
             End If
             getItemIndexForFareCalculation = minus_index - 1
         Catch ex As XmlException
