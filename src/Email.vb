@@ -242,7 +242,7 @@ Public Class Email
                     obj.CreateMailItem(oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText, mhtfile)
                     ' Only SMTP sends that return True are counted. Lotus sends never add to
                     ' emailcount.
-                    If obj.SendMail(obj.Email, True) Then : emailcount += 1 : End If
+                    If obj.SendMail(obj.Email, True) Then emailcount += 1
 
                     tableHTML.All(0).GetElementsByTagName("img")(0).SetAttribute("src", oXmlUserSettings.GetElementsByTagName("Image_Path").Item(0).InnerText)
 
@@ -407,10 +407,8 @@ Public Class Email
     End Function
 
     Private Sub Delete_attachment_from_disk(ByVal attachment As String)
-        Dim mhtFile As String = attachment
-
         ' The Exists check makes a missing file a no-op.
-        If System.IO.File.Exists(mhtFile) Then System.IO.File.Delete(mhtFile)
+        If System.IO.File.Exists(attachment) Then System.IO.File.Delete(attachment)
     End Sub
 
 End Class

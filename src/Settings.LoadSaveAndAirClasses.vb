@@ -135,30 +135,30 @@ Partial Public Class Settings
 
         ' The file is reloaded and edited here rather than oXmlAirClass, so the new ITEM reaches
         ' disk only. flgAirClass is cleared after each successful write to the air class file.
-        Dim remXMLdoc As New XmlDocument
-        remXMLdoc.Load(Application.StartupPath() & My.Settings.AirClassFile)
+        Dim airClassDoc As New XmlDocument
+        airClassDoc.Load(Application.StartupPath() & My.Settings.AirClassFile)
 
-        Dim remNewData, remNewClass, remNewCxr, remNewCom, remParentClass As XmlNode
+        Dim newItem, newClass, newCxr, newCommission, newParentClass As XmlNode
 
         ' A new ITEM gets CLASS, CXR, an empty COMMISSION and PARENTCLASS. Save_Record later fills
         ' COMMISSION per carrier.
-        remNewData = remXMLdoc.CreateElement("ITEM")
-        remNewClass = remXMLdoc.CreateElement("CLASS")
-        remNewClass.InnerText = txtClassCode.Text.Trim()
-        remNewCxr = remXMLdoc.CreateElement("CXR")
-        remNewCxr.InnerText = txtAirlineInfo.Text.Trim()
-        remNewCom = remXMLdoc.CreateElement("COMMISSION")
-        remNewCom.InnerText = ""
-        remParentClass = remXMLdoc.CreateElement("PARENTCLASS")
-        remParentClass.InnerText = txtClassName.Text
+        newItem = airClassDoc.CreateElement("ITEM")
+        newClass = airClassDoc.CreateElement("CLASS")
+        newClass.InnerText = txtClassCode.Text.Trim()
+        newCxr = airClassDoc.CreateElement("CXR")
+        newCxr.InnerText = txtAirlineInfo.Text.Trim()
+        newCommission = airClassDoc.CreateElement("COMMISSION")
+        newCommission.InnerText = ""
+        newParentClass = airClassDoc.CreateElement("PARENTCLASS")
+        newParentClass.InnerText = txtClassName.Text
 
-        remNewData.AppendChild(remNewClass)
-        remNewData.AppendChild(remNewCxr)
-        remNewData.AppendChild(remNewCom)
-        remNewData.AppendChild(remParentClass)
+        newItem.AppendChild(newClass)
+        newItem.AppendChild(newCxr)
+        newItem.AppendChild(newCommission)
+        newItem.AppendChild(newParentClass)
 
-        remXMLdoc.DocumentElement.AppendChild(remNewData)
-        remXMLdoc.Save(Application.StartupPath() & My.Settings.AirClassFile)
+        airClassDoc.DocumentElement.AppendChild(newItem)
+        airClassDoc.Save(Application.StartupPath() & My.Settings.AirClassFile)
 
         MessageBox.Show("Airline settings saved.", ApplicationName)
 
@@ -370,8 +370,7 @@ Partial Public Class Settings
             End Select
             txtEmail.Text = .GetElementsByTagName("EmailUserID").Item(0).InnerText
             txtEmailFrom.Text = .GetElementsByTagName("EmailFrom").Item(0).InnerText
-            ' IIf evaluates both branches, so Decrypt runs twice on the same text.
-            txtEmailPwd.Text = IIf(clsBusiness.Decrypt(.GetElementsByTagName("EmailPassword").Item(0).InnerText) = "", "", clsBusiness.Decrypt(.GetElementsByTagName("EmailPassword").Item(0).InnerText))
+            txtEmailPwd.Text = clsBusiness.Decrypt(.GetElementsByTagName("EmailPassword").Item(0).InnerText)
             txtConfEmailPwd.Text = txtEmailPwd.Text
             txtSMTP.Text = .GetElementsByTagName("SMTP").Item(0).InnerText
             txtPort.Value = .GetElementsByTagName("Port").Item(0).InnerText
@@ -383,7 +382,7 @@ Partial Public Class Settings
 
             txtLotusDatabase.Text = .GetElementsByTagName("Lotus_Database").Item(0).InnerText
             txtLotusServer.Text = .GetElementsByTagName("Lotus_Server").Item(0).InnerText
-            txtLotusPassword.Text = IIf(clsBusiness.Decrypt(.GetElementsByTagName("Lotus_Password").Item(0).InnerText) = "", "", clsBusiness.Decrypt(.GetElementsByTagName("Lotus_Password").Item(0).InnerText))
+            txtLotusPassword.Text = clsBusiness.Decrypt(.GetElementsByTagName("Lotus_Password").Item(0).InnerText)
             txtConfLotusPassword.Text = txtLotusPassword.Text
             chkLotusSavePassword.Checked = IIf(txtLotusPassword.Text = "", False, True)
 
@@ -431,7 +430,7 @@ Partial Public Class Settings
         End If
     End Sub
 
-    Private Sub chkEmailPassword_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAirlinePSF.GotFocus, txtPSF.GotFocus, _
+    Private Sub Control_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAirlinePSF.GotFocus, txtPSF.GotFocus, _
     txtPSFAmount.GotFocus, txtLogoWidth.GotFocus, txtCurCode.GotFocus, btnBrowseLogo.GotFocus, txtAgencyLogo.GotFocus, txtPhone.GotFocus, _
     txtAddress.GotFocus, txtAgentName.GotFocus, chkSSLEnabled.GotFocus, txtPort.GotFocus, txtSMTP.GotFocus, txtConfEmailPwd.GotFocus, _
     txtEmailPwd.GotFocus, txtEmailFrom.GotFocus, txtEmail.GotFocus, chkEmailPassword.GotFocus, txtConfSMSPwd.GotFocus, _
@@ -443,7 +442,7 @@ Partial Public Class Settings
         lblStatus.Visible = True
         lblStatus.Text = CType(tmpCon.Tag, String)
     End Sub
-    Private Sub btnCancel_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles chkAirlinePSF.MouseDown, txtPSF.MouseDown, _
+    Private Sub Control_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles chkAirlinePSF.MouseDown, txtPSF.MouseDown, _
     txtPSFAmount.MouseDown, txtLogoWidth.MouseDown, txtCurCode.MouseDown, btnBrowseLogo.MouseDown, txtAgencyLogo.MouseDown, txtPhone.MouseDown, _
     txtAddress.MouseDown, txtAgentName.MouseDown, chkSSLEnabled.MouseDown, txtPort.MouseDown, txtSMTP.MouseDown, txtConfEmailPwd.MouseDown, _
     txtEmailPwd.MouseDown, txtEmailFrom.MouseDown, txtEmail.MouseDown, chkEmailPassword.MouseDown, txtConfSMSPwd.MouseDown, _
