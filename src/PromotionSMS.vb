@@ -183,8 +183,7 @@ Public Class PromotionSMS
     End Sub
 
     Private Sub ToolStrip1_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolStrip1.ItemClicked
-        Dim Oitem As String = e.ClickedItem.Name
-        Select Case Oitem
+        Select Case e.ClickedItem.Name
             Case "BtnClientContact"
                 Dim Clientcontact As New Contact
                 Clientcontact.ShowInTaskbar = False

@@ -3,11 +3,11 @@ Public Class frmAbout
     Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Label2.Text = My.Application.Info.Version.ToString
 
-        lblLink.Text = My.Application.Info.Copyright.ToString & vbNewLine & _
-            "All Rights reserved." & vbNewLine & My.Application.Info.Trademark.ToString
+        lblLink.Text = My.Application.Info.Copyright & vbNewLine & _
+            "All Rights reserved." & vbNewLine & My.Application.Info.Trademark
 
         lblLink.Links(0).LinkData = "Copyright Information"
-        lblLink.Links.Add(60, 21, My.Application.Info.Trademark.ToString)
+        lblLink.Links.Add(60, 21, My.Application.Info.Trademark)
 
         If My.Settings.TrialFlag = "1" Then
             ' DateDiff counts whole days from ServerDate to ExpiryDate and goes negative once the

@@ -13,14 +13,14 @@ Public Class EmailTests
     Private d As Dialogs
     Private listener As TcpListener
     Private ReadOnly mails As New List(Of String) ' each mail received, as sent
-    Private ReadOnly exe As String = AppDomain.CurrentDomain.BaseDirectory
-    Private ReadOnly box As String = Path.Combine(exe, "outbox")
+    Private ReadOnly exeFolder As String = AppDomain.CurrentDomain.BaseDirectory
+    Private ReadOnly box As String = Path.Combine(exeFolder, "outbox")
     Private cwd As String
 
     <SetUp()> _
     Public Sub Preview()
         cwd = Environment.CurrentDirectory
-        Environment.CurrentDirectory = exe ' started from its folder: the logo path is relative
+        Environment.CurrentDirectory = exeFolder ' started from its folder: the logo path is relative
         If Directory.Exists(box) Then Directory.Delete(box, True)
         mails.Clear()
         d = New Dialogs()
@@ -141,7 +141,7 @@ Public Class EmailTests
         StringAssert.Contains("KHAN AHMED MR", mht)
         StringAssert.Contains("Dear Ahmed", mht)
         StringAssert.Contains("Content-Type: image/jpeg", mht)
-        Assert.IsFalse(File.Exists(exe & "KHANAHMEDMR-2141234567890.mht"))
+        Assert.IsFalse(File.Exists(exeFolder & "KHANAHMEDMR-2141234567890.mht"))
     End Sub
 
     <Test()> _
@@ -202,7 +202,7 @@ Public Class EmailTests
         StringAssert.Contains("CopyTo: desk@example.pk", memo)
         StringAssert.Contains("Best Regards.", memo)
         StringAssert.Contains("KHAN AHMED MR", File.ReadAllText(Outbox("*KHANAHMEDMR-2141234567890.mht").Single()))
-        Assert.IsFalse(File.Exists(exe & "KHANAHMEDMR-2141234567890.mht"))
+        Assert.IsFalse(File.Exists(exeFolder & "KHANAHMEDMR-2141234567890.mht"))
         ' The memo without an attachment carries its body; so does the plain overload and the HTTP form.
         Dim notes As New Business_Layer With {.emailTo = "desk@example.pk", .emailCC = "", .emailSubject = "Plain", .tableHTML = "<p>Itinerary</p>",
                                               .lotus_Server = "mail01/Travel", .lotus_Database = "mail\agent.nsf", .lotus_Password = ""}

@@ -229,7 +229,7 @@ Public Class OptionsTests
     <Test()> Public Sub Ads_BannerFromTheService_AndPrintAd()
         Using d As New Dialogs()
             Dim f = Open()
-            Dialogs.Pump(10000, Function() "" & CStr(f.pcbAd_Banner.Tag) <> "")
+            Dialogs.Pump(10000, Function() CStr(f.pcbAd_Banner.Tag) <> "")
             Assert.AreEqual("http://127.0.0.1:8081/files/ad1.html", f.pcbAd_Banner.Tag)
             Assert.IsNotNull(f.pcbAd_Banner.Image)
             Assert.AreEqual("15", Doc(Application.StartupPath & "/Ads.xml").SelectSingleNode("//Ads[Name='2.JPEG']/Ad_Duration").InnerText)
