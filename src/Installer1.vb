@@ -35,7 +35,7 @@ Imports System.Xml
     Public Overrides Sub Install(ByVal stateSaver As System.Collections.IDictionary)
         MyBase.Install(stateSaver)
         Dim blnFound As Boolean
-        'Now check if already entry has been updated in the Viewpoint toolbar
+        'Now check if already entry has been updated in ViewpoitnToolbar Builder
 
         Dim oXmlTr As New System.Xml.XmlTextReader("C:\fp\swdir\vptoolbar.XML")
         oXmlTr.WhitespaceHandling = System.Xml.WhitespaceHandling.None
